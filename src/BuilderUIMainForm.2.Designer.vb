@@ -1,0 +1,62 @@
+Partial Class BuilderUIMainForm
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents menuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpDocumentation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpSep0 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpHomepage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpCheckForUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpKnownIssues As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpLinks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpRevisions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsSearch As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSearchFind As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSearchReplace As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSearchGoto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsHelp As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHomePage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEdit As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbEditCut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsFile As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbFileNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbFileOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbFileSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbFilePrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsGrammar As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbGrammarUnindent As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGrammarIndent As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGrammarAutoAlign As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbGrammarUncomment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGrammarComment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsShow As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbShowGrammar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowParameter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowSymbols As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowCharSets As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowRules As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowLALR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowDFA As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbShowLog As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTest As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbTestShow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep0 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestParseAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestStep As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestPause As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestAbort As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep1 As System.Windows.Forms.ToolStripSeparator
+End Class
