@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BuilderUIMainForm
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -1679,4 +1695,188 @@ Partial Class BuilderUIMainForm
 
     End Sub
 
+    Friend WithEvents tscTop As System.Windows.Forms.ToolStripPanel
+    Friend WithEvents msMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents menuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileNewWizard As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuFileOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuFileExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuFilePrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFilePageSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileMRUSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuFileMRU0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileMRU1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileMRU2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileMRU3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuFileMRU4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuFileExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditUndo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditRedo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuEditCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuEditIndent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditUnindent As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuEditComment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditUncomment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuEditAutoAlign As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearchFind As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearchReplace As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearchGoToLine As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuSearchBookmarkToggle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearchBookmarkPrevious As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearchBookmarkNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuSearchBookmarksClear As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProject As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectAnalyzeGrammar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectCreateLALR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectCreateDFA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuProjectSaveTables As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuProjectSkeletonProgram As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuProjectReset As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsCreateWebPage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuToolsExport As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsExportText As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsExportXML As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsExportYACC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsSaveLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuToolsSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuToolsOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestMultiFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSep0 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuTestOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSaveAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuTestStep As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestParseAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestPause As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestAbort As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuTestOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestTrim As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuTestSep3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuTestExportTree As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowGrammar As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowParameters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowCharSets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowSymbols As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowRules As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowDFA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowLALR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowLog As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowSep0 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuWindowPredefined As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuWindowSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuWindowCascade As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpLinkACM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpLinkUnicode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpLinkSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpLinkSacState As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbEditUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditRedo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbFileNewWizard As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestOptions As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestTrim As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestExportTree As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsBookmarks As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbBookmarkToggle As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbBookmarkPrevious As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbBookmarkNext As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbBookmarkClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents imglstStateIcons As System.Windows.Forms.ImageList
+    Friend WithEvents MainPrintDialog As System.Windows.Forms.PrintDialog
+    Friend WithEvents ltStateWizard As TorrolinLayoutTable
+    Friend WithEvents cellStatus As TorrolinLayoutCell
+    Friend WithEvents lblStatus As System.Windows.Forms.Label
+    Friend WithEvents cellTitle As TorrolinLayoutCell
+    Friend WithEvents lblStateTitle As System.Windows.Forms.Label
+    Friend WithEvents TorrolinLayoutCell3 As TorrolinLayoutCell
+    Friend WithEvents picStateIcon As System.Windows.Forms.PictureBox
+    Friend WithEvents cellDescription As TorrolinLayoutCell
+    Friend WithEvents lblStateDescription As System.Windows.Forms.Label
+    Friend WithEvents cellContinue As TorrolinLayoutCell
+    Friend WithEvents btnContinue As System.Windows.Forms.Button
+    Friend WithEvents menuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpDocumentation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpSep0 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpHomepage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpCheckForUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpKnownIssues As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpLinks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents menuHelpRevisions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents menuHelpAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsSearch As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbSearchFind As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSearchReplace As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbSearchGoto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsHelp As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbHomePage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsEdit As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbEditCut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbEditDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsFile As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbFileNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbFileOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbFileSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbFilePrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsGrammar As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbGrammarUnindent As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGrammarIndent As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGrammarAutoAlign As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbGrammarUncomment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbGrammarComment As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsShow As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbShowGrammar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowParameter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowSymbols As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowCharSets As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowRules As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowLALR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbShowDFA As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbShowLog As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTest As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbTestShow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep0 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsbTestParseAll As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestStep As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestPause As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbTestAbort As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsTestSep1 As System.Windows.Forms.ToolStripSeparator
 End Class

@@ -1188,6 +1188,49 @@ Partial Public Class CodeTable
 
     End Sub
 
+    ''' <summary>
+    ''' Works out where a text goes in a cell: inside the padding, placed by the alignment when it
+    ''' fits. Text that does not fit is drawn from the left and clipped, or, with a left ellipsis
+    ''' mode, from the right edge so that its tail stays visible.
+    ''' </summary>
+    Private Function DrawTextConfig(ByRef g As Graphics, _
+                                    ByVal Text As String, _
+                                    ByVal DrawFont As Font, _
+                                    ByVal Align As CodeTable.ColumnAlign, _
+                                    ByVal Ellipsis As CodeTable.EllipsisMode, _
+                                    ByVal Style As TextStyle, _
+                                    ByVal DrawTop As Integer, _
+                                    ByVal DrawLeft As Integer, _
+                                    ByVal DrawWidth As Integer, _
+                                    ByVal DrawHeight As Integer, _
+                                    ByVal ColumnPadding As Integer, _
+                                    ByVal RowPadding As Integer) As CodeTable.TextConfig
+
+        Dim Config As CodeTable.TextConfig
+        Dim Width As Single = DrawWidth - ColumnPadding * 2
+        Dim TextWidth As Single = g.MeasureString(Text, DrawFont, MEASURE_MAX, Me.m_TextFormat).Width
+
+        Config.DrawText = Width > 0 And DrawHeight > RowPadding * 2
+        Config.Direction = CodeTable.DirectionConfig.LeftToRight
+        Config.Rect = New RectangleF(DrawLeft + ColumnPadding, DrawTop + RowPadding, Width, DrawHeight - RowPadding * 2)
+
+        If TextWidth <= Width Then
+            Dim Shift As Single = 0
+            Select Case Align
+                Case CodeTable.ColumnAlign.Right
+                    Shift = Width - TextWidth
+                Case CodeTable.ColumnAlign.Center
+                    Shift = (Width - TextWidth) / 2
+            End Select
+            Config.Rect.X += Shift
+            Config.Rect.Width -= Shift
+        ElseIf Ellipsis = CodeTable.EllipsisMode.Left Then
+            Config.Direction = CodeTable.DirectionConfig.RightToLeft
+        End If
+
+        Return Config
+    End Function
+
     Private Sub DrawImage(ByRef g As Graphics, _
                          ByVal Pic As System.Drawing.Image, _
                          ByVal Align As CodeTable.ColumnAlign, _

@@ -1,0 +1,31 @@
+''' <summary>
+''' The program's start and the state its windows share.
+''' </summary>
+Public Module BuilderUI
+
+    ''' <summary>
+    ''' A child window that shows the builder's data.
+    ''' </summary>
+    Public Interface IUpdateForm
+        ''' <summary>Updates the window's controls to the program's state.</summary>
+        Sub RefreshControls()
+        ''' <summary>Reloads the window's data from the builder.</summary>
+        Sub UpdateData()
+    End Interface
+
+    ''' <summary>
+    ''' The last text searched for.
+    ''' </summary>
+    Public FindLast As String = ""
+
+    ''' <summary>
+    ''' The Grammar window.
+    ''' </summary>
+    Public frmGrammar As BuilderUIGrammarForm
+
+    Public Sub Main()
+        Application.EnableVisualStyles()
+        Application.Run(New BuilderUIMainForm)
+    End Sub
+
+End Module
