@@ -9,6 +9,9 @@ Public Class BuilderUIMainForm
         BuilderUI.frmGrammar = New BuilderUIGrammarForm
         BuilderUI.frmGrammar.MdiParent = Me
         BuilderUI.frmGrammar.Show()
+        ' The window scales its controls to the font once they are laid out, so the state panel
+        ' is laid out again over the scaled cells.
+        Me.ltStateWizard.NotifyCellChanged()
     End Sub
 
 #End Region
