@@ -3,12 +3,23 @@
 ''' </summary>
 Public Class BuilderUIMainForm
 
+    Private m_Parameters As Form
+    Private m_Symbols As Form
+    Private m_Rules As Form
+    Private m_Log As Form
+    Private m_LALR As Form
+    Private m_DFA As Form
+    Private m_CharSets As Form
+    Friend m_Test As BuilderUITestForm
+
 #Region " Load "
 
     Private Sub BuilderUIMainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         BuilderUI.frmGrammar = New BuilderUIGrammarForm
         BuilderUI.frmGrammar.MdiParent = Me
         BuilderUI.frmGrammar.Show()
+        AddHandler BuilderUI.frmGrammar.txtGrammar.TextChanged, AddressOf txtGrammar_TextChanged
+        RefreshStatePanel()
         ' The window scales its controls to the font once they are laid out, so the state panel
         ' is laid out again over the scaled cells.
         Me.ltStateWizard.NotifyCellChanged()
@@ -22,6 +33,232 @@ Public Class BuilderUIMainForm
         BuilderUI.frmGrammar.Activate()
         Dim Find As New BuilderUIFind
         Find.Show(Me)
+    End Sub
+
+#End Region
+
+#Region " Project steps and the state panel "
+
+    ''' <summary>
+    ''' Runs the steps up to the one asked for: the earlier ones only where they are still to do,
+    ''' stopping at the first that fails; then reloads the windows and the state panel.
+    ''' </summary>
+    Private Sub RunSteps(ByVal Target As Builder.BuildStage)
+        Dim Success As Boolean = True
+        If Target = Builder.BuildStage.GrammarReady Or Builder.Stage < Builder.BuildStage.GrammarReady Then
+            Success = Builder.AnalyzeGrammar(BuilderUI.frmGrammar.txtGrammar.Text)
+        End If
+        If Success And Target >= Builder.BuildStage.LALRReady And (Target = Builder.BuildStage.LALRReady Or Builder.Stage < Builder.BuildStage.LALRReady) Then
+            Success = Builder.CreateLALR()
+        End If
+        If Success And Target = Builder.BuildStage.Complete Then
+            Builder.CreateDFA()
+        End If
+        UpdateChildren()
+    End Sub
+
+    ''' <summary>
+    ''' Reloads every open window that shows the builder's data, and the state panel.
+    ''' </summary>
+    Private Sub UpdateChildren()
+        For Each Child As Form In Me.MdiChildren
+            If TypeOf Child Is BuilderUI.IUpdateForm Then CType(Child, BuilderUI.IUpdateForm).UpdateData()
+        Next
+        RefreshStatePanel()
+    End Sub
+
+    ''' <summary>
+    ''' Shows where the build stands: its icon, the next step, and the last step's outcome.
+    ''' </summary>
+    Private Sub RefreshStatePanel()
+        Dim Icon As String, Title As String, Description As String
+        Dim Status As String = ""
+        Dim Last As Builder.LogEntry = Builder.Log.LastOrDefault(Function(E) E.Kind = Builder.LogKind.Success)
+        If Last IsNot Nothing Then Status = Last.Message
+        Select Case Builder.Stage
+            Case Builder.BuildStage.GrammarError
+                Icon = "Grammar Error" : Title = "Analyze the Grammar"
+                Description = "The grammar has errors: mend them and analyze it again."
+                Status = "See the log"
+            Case Builder.BuildStage.GrammarReady
+                Icon = If(Builder.Log.Any(Function(E) E.Kind = Builder.LogKind.Warning), "Grammar Warning", "Grammar Ready")
+                Title = "Create the LALR Parse Tables"
+                Description = "The grammar was analyzed. Next, the LALR parse tables are built."
+            Case Builder.BuildStage.LALRError
+                Icon = "LALR Error" : Title = "Create the LALR Parse Tables"
+                Description = "The grammar has conflicts: mend them and build the tables again."
+                Status = "See the log"
+            Case Builder.BuildStage.LALRReady
+                Icon = "LALR Ready" : Title = "Create the DFA Lexer Tables"
+                Description = "The LALR tables are ready. Next, the DFA lexer tables are built."
+            Case Builder.BuildStage.DFAError
+                Icon = "DFA Error" : Title = "Create the DFA Lexer Tables"
+                Description = "The terminals cannot be told apart: mend them and build the tables again."
+                Status = "See the log"
+            Case Builder.BuildStage.Complete
+                Icon = "Complete" : Title = "Test the Tables"
+                Description = "The tables are ready to test: Next opens the Test window."
+            Case Else
+                Icon = "Grammar Working" : Title = "Analyze the Grammar"
+                Description = "The grammar is read into its parameters, symbols and rules."
+                Status = ""
+        End Select
+        Me.picStateIcon.Image = Me.imglstStateIcons.Images(Icon)
+        Me.picStateIcon.Tag = Icon
+        Me.lblStateTitle.Text = Title
+        Me.lblStateDescription.Text = Description
+        Me.lblStatus.Text = Status
+    End Sub
+
+    Private Sub txtGrammar_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Builder.Stage <> Builder.BuildStage.None Then
+            Builder.Stage = Builder.BuildStage.None
+            RefreshStatePanel()
+        End If
+    End Sub
+
+    Private Sub menuProjectAnalyzeGrammar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectAnalyzeGrammar.Click
+        RunSteps(Builder.BuildStage.GrammarReady)
+    End Sub
+
+    Private Sub menuProjectCreateLALR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectCreateLALR.Click
+        RunSteps(Builder.BuildStage.LALRReady)
+    End Sub
+
+    Private Sub menuProjectCreateDFA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuProjectCreateDFA.Click
+        RunSteps(Builder.BuildStage.Complete)
+    End Sub
+
+    Private Sub btnContinue_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnContinue.Click
+        Select Case Builder.Stage
+            Case Builder.BuildStage.None, Builder.BuildStage.GrammarError
+                RunSteps(Builder.BuildStage.GrammarReady)
+            Case Builder.BuildStage.GrammarReady, Builder.BuildStage.LALRError
+                RunSteps(Builder.BuildStage.LALRReady)
+            Case Builder.BuildStage.LALRReady, Builder.BuildStage.DFAError
+                RunSteps(Builder.BuildStage.Complete)
+            Case Else
+                ShowTest()
+        End Select
+    End Sub
+
+#End Region
+
+#Region " Windows "
+
+    ''' <summary>
+    ''' Brings a child window to the front, creating it anew where it was closed.
+    ''' </summary>
+    Private Sub ShowChild(Of T As Form)(ByRef Window As T, ByVal Create As Func(Of T))
+        If Window Is Nothing OrElse Window.IsDisposed Then
+            Window = Create()
+            Window.MdiParent = Me
+        End If
+        Window.Show()
+        Window.BringToFront()
+        Window.Activate()
+    End Sub
+
+    Private Sub menuWindowParameters_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowParameters.Click, tsbShowParameter.Click
+        ShowChild(m_Parameters, Function() New BuilderUIParameterForm)
+    End Sub
+
+    Private Sub menuWindowSymbols_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowSymbols.Click, tsbShowSymbols.Click
+        ShowChild(m_Symbols, Function() New BuilderUITableForm("Symbols", _
+            Sub(Table) Builder.Symbols.ForEach(Sub(S) Table.Add(S.Index, S.ToString(), S.Kind.ToString())), _
+            "Index", 50, "Name", 150, "Kind", 100))
+    End Sub
+
+    Private Sub menuWindowRules_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowRules.Click, tsbShowRules.Click
+        ShowChild(m_Rules, Function() New BuilderUITableForm("Rules", _
+            Sub(Table) Builder.Rules.ForEach(Sub(R) Table.Add(R.Index, R.ToString())), _
+            "Index", 50, "Rule", 400))
+    End Sub
+
+    Private Sub menuWindowLog_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowLog.Click, tsbShowLog.Click
+        ShowChild(m_Log, Function() New BuilderUITableForm("Log", _
+            Sub(Table) Builder.Log.ForEach(Sub(L) Table.Add(L.Kind.ToString(), L.Section.ToString(), L.Message, If(L.Line > 0, L.Line.ToString(), ""))), _
+            "Kind", 70, "Section", 70, "Message", 400, "Line", 50))
+    End Sub
+
+    Private Sub menuWindowLALR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowLALR.Click, tsbShowLALR.Click
+        ShowChild(m_LALR, Function() New BuilderUITableForm("LALR States", _
+            Sub(Table)
+                For Each State As Builder.LRState In Builder.LALRStates
+                    Table.Add("State " & State.Index)
+                    State.Actions.ForEach(Sub(A) Table.Add("", A.Symbol.ToString(), A.Kind.ToString(), If(A.Kind = Builder.ActionKind.Accept, "", A.Target.ToString())))
+                Next
+            End Sub, "State", 70, "Symbol", 120, "Action", 70, "Target", 60))
+    End Sub
+
+    Private Sub menuWindowDFA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowDFA.Click, tsbShowDFA.Click
+        ShowChild(m_DFA, Function() New BuilderUITableForm("DFA States", _
+            Sub(Table)
+                For Each State As Builder.DFAState In Builder.DFAStates
+                    Table.Add("State " & State.Index, If(State.Accept Is Nothing, "", State.Accept.ToString()))
+                    State.Edges.ForEach(Sub(Edge) Table.Add("", "", "Set " & Edge.CharSetIndex & ": " & Builder.CharSets(Edge.CharSetIndex).ToString(), Edge.Target))
+                Next
+            End Sub, "State", 70, "Accept", 100, "Character Set", 250, "Target", 60))
+    End Sub
+
+    Private Sub menuWindowCharSets_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowCharSets.Click, tsbShowCharSets.Click
+        ShowChild(m_CharSets, Function() New BuilderUITableForm("Character Sets", _
+            Sub(Table)
+                For Index As Integer = 0 To Builder.CharSets.Count - 1
+                    Table.Add(Index, Builder.CharSets(Index).ToString())
+                Next
+            End Sub, "Index", 50, "Characters", 400))
+    End Sub
+
+#End Region
+
+#Region " Test "
+
+    Private Sub ShowTest()
+        ShowChild(m_Test, Function() New BuilderUITestForm)
+    End Sub
+
+    Private Sub menuWindowTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowTest.Click, tsbTestShow.Click
+        ShowTest()
+    End Sub
+
+    Private Sub menuTestOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestOpen.Click, tsbTestOpen.Click
+        ShowTest()
+        Using Dialog As New OpenFileDialog With {.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"}
+            If Dialog.ShowDialog(Me) = DialogResult.OK Then m_Test.OpenFile(Dialog.FileName)
+        End Using
+    End Sub
+
+    Private Sub menuTestSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestSave.Click, tsbTestSave.Click
+        ShowTest()
+        If m_Test.FileName = "" Then
+            Using Dialog As New SaveFileDialog With {.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"}
+                If Dialog.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                m_Test.FileName = Dialog.FileName
+            End Using
+        End If
+        m_Test.SaveFile(m_Test.FileName)
+    End Sub
+
+    Private Sub menuTestStep_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestStep.Click, tsbTestStep.Click
+        ShowTest()
+        m_Test.Pause()
+        m_Test.DoStep()
+    End Sub
+
+    Private Sub menuTestParseAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestParseAll.Click, tsbTestParseAll.Click
+        ShowTest()
+        m_Test.ParseAll()
+    End Sub
+
+    Private Sub menuTestPause_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestPause.Click, tsbTestPause.Click
+        ShowTest()
+        m_Test.Pause()
+    End Sub
+
+    Private Sub menuTestAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuTestAbort.Click, tsbTestAbort.Click
+        ShowTest()
+        m_Test.Abort()
     End Sub
 
 #End Region

@@ -87,7 +87,7 @@ Public Class BuilderTests
     <Fact>
     Public Sub DFAMatchesLongestAndLetsALiteralWin()
         Assert.True(Build(Expressions), String.Join(vbLf, Errors()))
-        Dim Tokens = From S In Parse("let + letter * 12.5 + LET") Where S.Kind = Builder.ParseEvent.TokenRead Select S.Symbol.Name & "=" & S.Text
+        Dim Tokens = From S In Parse("let + letter * 12.5 + LET") Where S.Kind = Builder.ParseEvent.TokenRead Select S.Symbol.ToString() & "=" & S.Text
         Assert.Equal({"let=let", "'+'=+", "Id=letter", "'*'=*", "Number=12.5", "'+'=+", "let=LET", "EOF="}, Tokens)
         Assert.NotEmpty(Builder.CharSets)
     End Sub

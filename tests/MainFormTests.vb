@@ -83,4 +83,88 @@ Public Class MainFormTests
         Assert.Equal("<B> :", OpenFind().txtFind.Text)
     End Sub
 
+    Private Function Rows(ByVal Title As String) As String()
+        Dim Child As Form = m_Main.MdiChildren.Last(Function(F) F.Text = Title)
+        Dim Table As CodeTable = Child.Controls.OfType(Of CodeTable)().Single()
+        Return Enumerable.Range(0, Table.Rows.Count).Select(Function(R) String.Join("|", Enumerable.Range(0, Table.Columns.Count).Select(Function(C) Table.Rows(R, C)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub AnalysisFillsTheWindowsAndThePanel()
+        BuilderUI.frmGrammar.txtGrammar.Text = BuilderTests.Expressions
+        Assert.Equal("Analyze the Grammar", m_Main.lblStateTitle.Text)
+        m_Main.tsbShowParameter.PerformClick()
+        m_Main.menuWindowSymbols.PerformClick()
+        m_Main.btnContinue.PerformClick()
+        Assert.Equal({"Name|Calc", "Start Symbol|<Exp>"}, Rows("Parameters"))
+        Assert.Equal("0|EOF|End", Rows("Symbols")(0))
+        Assert.Equal("13|<Value>|Nonterminal", Rows("Symbols")(13))
+        Assert.Equal("Grammar Ready", m_Main.picStateIcon.Tag)
+        Assert.Equal("Create the LALR Parse Tables", m_Main.lblStateTitle.Text)
+        Assert.Equal("The grammar was analyzed: 14 symbols, 8 rules.", m_Main.lblStatus.Text)
+
+        BuilderUI.frmGrammar.txtGrammar.Text = """Start Symbol"" = <S>" & vbLf & "<S> ::= <T>"
+        Assert.Equal("Analyze the Grammar", m_Main.lblStateTitle.Text)
+        m_Main.menuProjectAnalyzeGrammar.PerformClick()
+        m_Main.tsbShowLog.PerformClick()
+        Assert.Equal({"Error|Grammar|The nonterminal <T> is used but has no rules.|2"}, Rows("Log"))
+        Assert.Equal("Grammar Error", m_Main.picStateIcon.Tag)
+        Assert.Equal("See the log", m_Main.lblStatus.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TablesAreBuiltStepByStepIntoTheirWindows()
+        BuilderUI.frmGrammar.txtGrammar.Text = """Start Symbol"" = <S>" & vbLf & "<S> ::= '(' <S> ')' | x"
+        m_Main.menuProjectCreateLALR.PerformClick()
+        Assert.Equal("LALR Ready", m_Main.picStateIcon.Tag)
+        m_Main.tsbShowLALR.PerformClick()
+        Assert.Equal({"State 0|||", "|'('|Shift|1", "|x|Shift|2", "|<S>|Goto|3"}, Rows("LALR States").Take(4))
+        m_Main.btnContinue.PerformClick()
+        Assert.Equal("Complete", m_Main.picStateIcon.Tag)
+        m_Main.menuWindowDFA.PerformClick()
+        m_Main.tsbShowCharSets.PerformClick()
+        Assert.Contains("||Set 0: {#9}..{#13} {#32} {#160}|1", Rows("DFA States"))
+        Assert.Equal("0|{#9}..{#13} {#32} {#160}", Rows("Character Sets")(0))
+
+        BuilderUI.frmGrammar.txtGrammar.Text = """Start Symbol"" = <E>" & vbLf & "<E> ::= <E> '+' <E> | n"
+        m_Main.menuProjectCreateDFA.PerformClick()
+        Assert.Equal("LALR Error", m_Main.picStateIcon.Tag)
+        Assert.Empty(Builder.DFAStates)
+        BuilderUI.frmGrammar.txtGrammar.Text = """Start Symbol"" = <S>" & vbLf & "A = {Letter}+" & vbLf & "B = {Letter}+" & vbLf & "<S> ::= A B"
+        m_Main.menuProjectCreateDFA.PerformClick()
+        Assert.Equal("DFA Error", m_Main.picStateIcon.Tag)
+        m_Main.menuWindowLog.PerformClick()
+        Assert.StartsWith("Error|DFA|DFA state 2 accepts both A and B", Rows("Log").Last())
+    End Sub
+
+    <Fact>
+    Public Sub TestWindowStepsParsesPausesAndStops()
+        BuilderUI.frmGrammar.txtGrammar.Text = BuilderTests.Expressions
+        m_Main.tsbTestStep.PerformClick()
+        Dim Test As BuilderUITestForm = m_Main.m_Test
+        Assert.Equal("The tables must be built first.", Test.lblStatus.Text)
+        Assert.Equal(0, Test.tblParse.Rows.Count)
+
+        m_Main.menuProjectCreateDFA.PerformClick()
+        Dim File As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(File, "a + 2 !")
+        Test.OpenFile(File)
+        m_Main.menuTestStep.PerformClick()
+        m_Main.menuTestStep.PerformClick()
+        Assert.Equal({"Token Read|Id 'a'", "Shift|State 1"}, Rows("Test"))
+        m_Main.tsbTestAbort.PerformClick()
+        Test.txtTest.Text = "a + (2 * b)"
+        m_Main.tsbTestParseAll.PerformClick()
+        m_Main.menuTestPause.PerformClick()
+        Dim Paused As Integer = Test.tblParse.Rows.Count
+        Assert.Equal("Token Read|Id 'a'", Rows("Test")(0))
+        m_Main.menuTestParseAll.PerformClick()
+        Do While Test.tmrParse.Enabled
+            Application.DoEvents()
+        Loop
+        Assert.True(Test.tblParse.Rows.Count > Paused)
+        Assert.Equal("Accept|", Rows("Test").Last())
+        Assert.Equal("The text was accepted.", Test.lblStatus.Text)
+    End Sub
+
 End Class
