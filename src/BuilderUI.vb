@@ -23,6 +23,16 @@ Public Module BuilderUI
     ''' </summary>
     Public frmGrammar As BuilderUIGrammarForm
 
+    ''' <summary>
+    ''' Tells the user something in a message box with a title.
+    ''' </summary>
+    Public Say As Action(Of String, String) = Sub(Text, Title) MessageBox.Show(Text, Title)
+
+    ''' <summary>
+    ''' Asks the user a question that has Yes, No and Cancel for answers.
+    ''' </summary>
+    Public Ask As Func(Of String, String, DialogResult) = Function(Text, Title) MessageBox.Show(Text, Title, MessageBoxButtons.YesNoCancel)
+
     Public Sub Main()
         Application.EnableVisualStyles()
         Application.Run(New BuilderUIMainForm)

@@ -263,4 +263,44 @@ Public Class BuilderUIMainForm
 
 #End Region
 
+#Region " Help "
+
+    Private Sub menuHelpAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpAbout.Click
+        BuilderUI.Say(My.Application.Info.Description & vbLf & "Version " & My.Application.Info.Version.ToString(), Me.Text)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the web page of a setting with the desktop's opener, or says which key to set.
+    ''' </summary>
+    Private Sub OpenPage(ByVal Key As String)
+        Dim Address As String = System.Configuration.ConfigurationManager.AppSettings(Key)
+        If String.IsNullOrEmpty(Address) Then
+            BuilderUI.Say("No address is set for this page: set the key " & Key & " in the program's settings (App.exe.config).", Me.Text)
+        Else
+            Process.Start(New ProcessStartInfo("xdg-open", Address) With {.UseShellExecute = False})
+        End If
+    End Sub
+
+    Private Sub menuHelpDocumentation_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpDocumentation.Click, tsbHelp.Click
+        OpenPage("DocumentationPage")
+    End Sub
+
+    Private Sub menuHelpHomepage_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpHomepage.Click, tsbHomePage.Click
+        OpenPage("HomePage")
+    End Sub
+
+    Private Sub menuHelpCheckForUpdates_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpCheckForUpdates.Click
+        OpenPage("UpdatesPage")
+    End Sub
+
+    Private Sub menuHelpKnownIssues_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpKnownIssues.Click
+        OpenPage("KnownIssuesPage")
+    End Sub
+
+    Private Sub menuHelpRevisions_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuHelpRevisions.Click
+        OpenPage("RevisionsPage")
+    End Sub
+
+#End Region
+
 End Class
