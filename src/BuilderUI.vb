@@ -33,6 +33,11 @@ Public Module BuilderUI
     ''' </summary>
     Public Ask As Func(Of String, String, DialogResult) = Function(Text, Title) MessageBox.Show(Text, Title, MessageBoxButtons.YesNoCancel)
 
+    ''' <summary>
+    ''' Asks the user for a line of text; "" when the user cancels.
+    ''' </summary>
+    Public AskText As Func(Of String, String, String) = Function(Prompt, Title) InputBox(Prompt, Title)
+
     Public Sub Main()
         Application.EnableVisualStyles()
         Application.Run(New BuilderUIMainForm)

@@ -303,4 +303,201 @@ Public Class BuilderUIMainForm
 
 #End Region
 
+#Region " File "
+
+    Private Const GRAMMAR_FILTER As String = "Grammar files (*.grm)|*.grm|All files (*.*)|*.*"
+    Friend WithEvents m_PrintDocument As New Drawing.Printing.PrintDocument
+    Private m_PrintLine As Integer
+    Friend m_PrintedPages As Integer
+
+    ''' <summary>
+    ''' Asks whether to save a changed grammar.
+    ''' </summary>
+    ''' <returns>False when the user cancels, or the save does not happen.</returns>
+    Private Function SaveChanges() As Boolean
+        If Not BuilderUI.frmGrammar.Modified Then Return True
+        Select Case BuilderUI.Ask("The grammar has changed. Save it?", Me.Text)
+            Case DialogResult.Yes
+                Return SaveGrammar()
+            Case DialogResult.No
+                Return True
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Puts the builder back at the first step with its tables and windows cleared.
+    ''' </summary>
+    Private Sub ResetBuilder()
+        Builder.Clear()
+        UpdateChildren()
+    End Sub
+
+    Private Sub menuFileNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileNew.Click, tsbFileNew.Click
+        If Not SaveChanges() Then Exit Sub
+        BuilderUI.frmGrammar.txtGrammar.Text = ""
+        BuilderUI.frmGrammar.SetFile("")
+        ResetBuilder()
+    End Sub
+
+    Private Sub menuFileOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileOpen.Click, tsbFileOpen.Click
+        If Not SaveChanges() Then Exit Sub
+        Using Dialog As New OpenFileDialog With {.Filter = GRAMMAR_FILTER}
+            If Dialog.ShowDialog(Me) = DialogResult.OK Then OpenGrammar(Dialog.FileName)
+        End Using
+    End Sub
+
+    Friend Sub OpenGrammar(ByVal Path As String)
+        BuilderUI.frmGrammar.txtGrammar.Text = IO.File.ReadAllText(Path)
+        BuilderUI.frmGrammar.SetFile(Path)
+        ResetBuilder()
+    End Sub
+
+    Private Sub menuFileSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFileSave.Click, tsbFileSave.Click
+        SaveGrammar()
+    End Sub
+
+    ''' <summary>
+    ''' Saves the grammar to its file, asking for a name the first time.
+    ''' </summary>
+    Friend Function SaveGrammar() As Boolean
+        Dim Path As String = BuilderUI.frmGrammar.FileName
+        If Path = "" Then
+            Using Dialog As New SaveFileDialog With {.Filter = GRAMMAR_FILTER}
+                If Dialog.ShowDialog(Me) <> DialogResult.OK Then Return False
+                Path = Dialog.FileName
+            End Using
+        End If
+        IO.File.WriteAllText(Path, BuilderUI.frmGrammar.txtGrammar.Text)
+        BuilderUI.frmGrammar.SetFile(Path)
+        Return True
+    End Function
+
+    Private Sub menuFilePrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuFilePrint.Click, tsbFilePrint.Click
+        Me.MainPrintDialog.Document = m_PrintDocument
+        If Me.MainPrintDialog.ShowDialog(Me) = DialogResult.OK Then m_PrintDocument.Print()
+    End Sub
+
+    Private Sub m_PrintDocument_BeginPrint(ByVal sender As Object, ByVal e As Drawing.Printing.PrintEventArgs) Handles m_PrintDocument.BeginPrint
+        m_PrintLine = 0
+        m_PrintedPages = 0
+    End Sub
+
+    ''' <summary>
+    ''' Prints as many of the grammar's lines as the page holds, in the editor's font.
+    ''' </summary>
+    Private Sub m_PrintDocument_PrintPage(ByVal sender As Object, ByVal e As Drawing.Printing.PrintPageEventArgs) Handles m_PrintDocument.PrintPage
+        Dim Lines() As String = BuilderUI.frmGrammar.txtGrammar.Text.Split(CChar(vbLf))
+        Dim PrintFont As Font = BuilderUI.frmGrammar.txtGrammar.Font
+        Dim LineHeight As Single = PrintFont.GetHeight(e.Graphics)
+        Dim Y As Single = e.MarginBounds.Top
+        Do While m_PrintLine < Lines.Length AndAlso Y + LineHeight <= e.MarginBounds.Bottom
+            e.Graphics.DrawString(Lines(m_PrintLine).TrimEnd(CChar(vbCr)), PrintFont, Brushes.Black, e.MarginBounds.Left, Y)
+            Y += LineHeight
+            m_PrintLine += 1
+        Loop
+        m_PrintedPages += 1
+        e.HasMorePages = m_PrintLine < Lines.Length
+    End Sub
+
+#End Region
+
+#Region " Edit "
+
+    ''' <summary>
+    ''' The editor of the active window: the grammar's, or the Test window's.
+    ''' </summary>
+    Private Function ActiveEditor() As CodeBox
+        If Me.ActiveMdiChild Is m_Test AndAlso m_Test IsNot Nothing Then Return m_Test.txtTest
+        Return BuilderUI.frmGrammar.txtGrammar
+    End Function
+
+    Private Sub menuEditCut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditCut.Click, tsbEditCut.Click
+        ActiveEditor().Cut()
+    End Sub
+
+    Private Sub menuEditCopy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditCopy.Click, tsbEditCopy.Click
+        ActiveEditor().Copy()
+    End Sub
+
+    Private Sub menuEditPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditPaste.Click, tsbEditPaste.Click
+        ActiveEditor().Paste()
+    End Sub
+
+    Private Sub menuEditDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditDelete.Click, tsbEditDelete.Click
+        ActiveEditor().Delete()
+    End Sub
+
+    Private Const INDENT As String = "    "
+
+    Private Sub menuEditIndent_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditIndent.Click, tsbGrammarIndent.Click
+        BuilderUI.frmGrammar.txtGrammar.ChangeLines(Function(Lines) Lines.Select(Function(L) INDENT & L).ToArray())
+    End Sub
+
+    Private Sub menuEditUnindent_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditUnindent.Click, tsbGrammarUnindent.Click
+        BuilderUI.frmGrammar.txtGrammar.ChangeLines(Function(Lines) Lines.Select( _
+            Function(L) If(L.StartsWith(vbTab), L.Substring(1), L.Substring(Math.Min(L.Length - L.TrimStart(" "c).Length, INDENT.Length)))).ToArray())
+    End Sub
+
+    Private Sub menuEditComment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditComment.Click, tsbGrammarComment.Click
+        BuilderUI.frmGrammar.txtGrammar.ChangeLines(Function(Lines) Lines.Select(Function(L) "!" & L).ToArray())
+    End Sub
+
+    Private Sub menuEditUncomment_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditUncomment.Click, tsbGrammarUncomment.Click
+        BuilderUI.frmGrammar.txtGrammar.ChangeLines(Function(Lines) Lines.Select(Function(L) If(L.StartsWith("!"), L.Substring(1), L)).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Sets the '=' or '::=' of each definition and the '|' of each continuation line in one
+    ''' column, just past the longest name.
+    ''' </summary>
+    Private Sub menuEditAutoAlign_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuEditAutoAlign.Click, tsbGrammarAutoAlign.Click
+        Dim Definition As New System.Text.RegularExpressions.Regex("^\s*(""[^""]*""|\{[^}]*\}|<[^>]*>|[A-Za-z0-9_.\-]+(?: [A-Za-z0-9_.\-]+)*)\s*(::=|=)\s*(.*)$")
+        Dim Continuation As New System.Text.RegularExpressions.Regex("^\s*\|\s*(.*)$")
+        BuilderUI.frmGrammar.txtGrammar.ChangeLines( _
+            Function(Lines)
+                Dim Column As Integer = Lines.Select(Function(L) Definition.Match(L)).Where(Function(M) M.Success).Select(Function(M) M.Groups(1).Length).DefaultIfEmpty(0).Max() + 1
+                Return Lines.Select(Function(L)
+                                        Dim M = Definition.Match(L)
+                                        If M.Success Then Return (M.Groups(1).Value.PadRight(Column) & M.Groups(2).Value & " " & M.Groups(3).Value).TrimEnd()
+                                        M = Continuation.Match(L)
+                                        If M.Success Then Return (Space(Column) & "| " & M.Groups(1).Value).TrimEnd()
+                                        Return L
+                                    End Function).ToArray()
+            End Function)
+    End Sub
+
+#End Region
+
+#Region " Search: replace and go to line "
+
+    Private Sub menuSearchReplace_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSearchReplace.Click, tsbSearchReplace.Click
+        BuilderUI.frmGrammar.Show()
+        BuilderUI.frmGrammar.Activate()
+        Dim Replace As New BuilderUIReplace
+        Replace.Show(Me)
+    End Sub
+
+    Private Sub menuSearchGoToLine_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSearchGoToLine.Click, tsbSearchGoto.Click
+        Dim Answer As String = BuilderUI.AskText("Go to line number:", Me.Text)
+        Dim Line As Integer
+        If Not Integer.TryParse(Answer, Line) Then
+            BuilderUI.Say("No line number was given.", Me.Text)
+        ElseIf Not BuilderUI.frmGrammar.txtGrammar.GoToLine(Line) Then
+            BuilderUI.Say("The grammar has no line " & Line & ".", Me.Text)
+        End If
+    End Sub
+
+#End Region
+
+#Region " Grammar window "
+
+    Private Sub menuWindowGrammar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuWindowGrammar.Click, tsbShowGrammar.Click
+        BuilderUI.frmGrammar.Show()
+        BuilderUI.frmGrammar.BringToFront()
+        BuilderUI.frmGrammar.Activate()
+    End Sub
+
+#End Region
+
 End Class

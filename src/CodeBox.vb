@@ -53,7 +53,7 @@ Public Class CodeBox
 
     Public ReadOnly Property HasSelection() As Boolean
         Get
-            Return m_Text.SelectionLength > 0
+            Return m_Text.SelectedText.Length > 0
         End Get
     End Property
 
@@ -79,7 +79,7 @@ Public Class CodeBox
 
     Public ReadOnly Property SelectionLength() As Integer
         Get
-            Return m_Text.SelectionLength
+            Return m_Text.SelectedText.Length
         End Get
     End Property
 
@@ -96,6 +96,13 @@ Public Class CodeBox
         End Get
     End Property
 
+    ''' <summary>
+    ''' The line, from 0, of a character.
+    ''' </summary>
+    Private Function LineOf(ByVal Index As Integer) As Integer
+        Return m_Text.Text.Substring(0, Math.Min(Index, m_Text.TextLength)).Count(Function(C) C = vbLf)
+    End Function
+
     Private Function Comparison(ByVal CaseSensitive As Boolean) As StringComparison
         Return If(CaseSensitive, StringComparison.Ordinal, StringComparison.OrdinalIgnoreCase)
     End Function
@@ -107,7 +114,7 @@ Public Class CodeBox
     Public Function FindNext(ByVal Text As String, ByVal CaseSensitive As Boolean) As Boolean
         If Text = "" Then Return False
         Dim Source As String = m_Text.Text
-        Dim Index As Integer = Source.IndexOf(Text, Math.Min(m_Text.SelectionStart + m_Text.SelectionLength, Source.Length), Comparison(CaseSensitive))
+        Dim Index As Integer = Source.IndexOf(Text, Math.Min(m_Text.SelectionStart + m_Text.SelectedText.Length, Source.Length), Comparison(CaseSensitive))
         If Index = -1 Then Index = Source.IndexOf(Text, Comparison(CaseSensitive))
         If Index = -1 Then Return False
 
@@ -135,7 +142,7 @@ Public Class CodeBox
     Public Sub ClearHighlight()
         If m_HighlightStart = -1 Then Exit Sub
         Dim Start As Integer = m_Text.SelectionStart
-        Dim Length As Integer = m_Text.SelectionLength
+        Dim Length As Integer = m_Text.SelectedText.Length
         m_Text.Select(Math.Min(m_HighlightStart, m_Text.TextLength), m_HighlightLength)
         m_Text.SelectionBackColor = m_Text.BackColor
         m_Text.Select(Start, Length)
@@ -153,7 +160,7 @@ Public Class CodeBox
         Dim Index As Integer = Source.IndexOf(Text, Comparison(CaseSensitive))
         Do While Index <> -1
             Count += 1
-            m_Bookmarks.Add(m_Text.GetLineFromCharIndex(Index))
+            m_Bookmarks.Add(LineOf(Index))
             Index = Source.IndexOf(Text, Index + Text.Length, Comparison(CaseSensitive))
         Loop
         m_Margin.Invalidate()
@@ -178,6 +185,84 @@ Public Class CodeBox
     Private Sub m_Text_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles m_Text.TextChanged
         m_Margin.Invalidate()
         Me.OnTextChanged(e)
+    End Sub
+
+#End Region
+
+#Region " Edit commands "
+
+    Public Sub Cut()
+        m_Text.Cut()
+    End Sub
+
+    Public Sub Copy()
+        m_Text.Copy()
+    End Sub
+
+    Public Sub Paste()
+        m_Text.Paste()
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the selection.
+    ''' </summary>
+    Public Sub Delete()
+        m_Text.SelectedText = ""
+    End Sub
+
+    ''' <summary>
+    ''' Replaces the selected text.
+    ''' </summary>
+    Public Sub ReplaceSelection(ByVal Text As String)
+        m_Text.SelectedText = Text
+    End Sub
+
+    ''' <summary>
+    ''' Replaces every occurrence of a text.
+    ''' </summary>
+    ''' <returns>The number replaced.</returns>
+    Public Function ReplaceAll(ByVal Text As String, ByVal Replacement As String, ByVal CaseSensitive As Boolean) As Integer
+        If Text = "" Then Return 0
+        Dim Count As Integer = 0
+        Dim Source As String = m_Text.Text
+        Dim Result As New System.Text.StringBuilder
+        Dim Start As Integer = 0
+        Dim Index As Integer = Source.IndexOf(Text, Comparison(CaseSensitive))
+        Do While Index <> -1
+            Count += 1
+            Result.Append(Source, Start, Index - Start).Append(Replacement)
+            Start = Index + Text.Length
+            Index = Source.IndexOf(Text, Start, Comparison(CaseSensitive))
+        Loop
+        If Count > 0 Then Me.Text = Result.Append(Source.Substring(Start)).ToString()
+        Return Count
+    End Function
+
+    ''' <summary>
+    ''' Moves the caret to the start of a line, from 1, and scrolls it into view.
+    ''' </summary>
+    ''' <returns>False, moving nothing, when the text has no such line.</returns>
+    Public Function GoToLine(ByVal Line As Integer) As Boolean
+        If Line < 1 Or Line > m_Text.Lines.Length Then Return False
+        SelectRange(m_Text.GetFirstCharIndexFromLine(Line - 1), 0)
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Changes each line that the selection touches (the caret's line where nothing is selected),
+    ''' and selects those lines.
+    ''' </summary>
+    Public Sub ChangeLines(ByVal Change As Func(Of String(), String()))
+        Dim Lines As New List(Of String)(m_Text.Text.Split(CChar(vbLf)))
+        Dim First As Integer = LineOf(m_Text.SelectionStart)
+        Dim Last As Integer = LineOf(m_Text.SelectionStart + Math.Max(m_Text.SelectedText.Length - 1, 0))
+        Dim Changed() As String = Change(Lines.GetRange(First, Last - First + 1).ToArray())
+        Lines.RemoveRange(First, Last - First + 1)
+        Lines.InsertRange(First, Changed)
+        Last = First + Changed.Length - 1
+        Me.Text = String.Join(vbLf, Lines)
+        Dim Start As Integer = Lines.Take(First).Sum(Function(L) L.Length + 1)
+        SelectRange(Start, Lines.Skip(First).Take(Last - First + 1).Sum(Function(L) L.Length + 1) - 1)
     End Sub
 
 #End Region
