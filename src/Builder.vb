@@ -157,6 +157,21 @@ Public Module Builder
         CharSets.Clear()
     End Sub
 
+    ''' <summary>
+    ''' Ends a step: it fails where the log has gained an error since it began, else it logs its
+    ''' success.
+    ''' </summary>
+    ''' <param name="Errors">The log's length when the step began.</param>
+    Private Function FinishStep(ByVal Errors As Integer, ByVal Failed As BuildStage, ByVal Ready As BuildStage, ByVal Section As LogSection, ByVal Message As String) As Boolean
+        If Log.Skip(Errors).Any(Function(E) E.Kind = LogKind.Error) Then
+            Stage = Failed
+            Return False
+        End If
+        AddLog(LogKind.Success, Section, Message)
+        Stage = Ready
+        Return True
+    End Function
+
     Private Function FindSymbol(ByVal Name As String, ByVal Kind As SymbolKind) As Symbol
         For Each Item As Symbol In Symbols
             If (Item.Kind = SymbolKind.Nonterminal) = (Kind = SymbolKind.Nonterminal) AndAlso _
@@ -390,13 +405,8 @@ Public Module Builder
             Next
         End If
 
-        If Log.Any(Function(E) E.Kind = LogKind.Error) Then
-            Stage = BuildStage.GrammarError
-            Return False
-        End If
-        AddLog(LogKind.Success, LogSection.Grammar, "The grammar was analyzed: " & Symbols.Count & " symbols, " & Rules.Count & " rules.")
-        Stage = BuildStage.GrammarReady
-        Return True
+        Return FinishStep(0, BuildStage.GrammarError, BuildStage.GrammarReady, LogSection.Grammar, _
+                          "The grammar was analyzed: " & Symbols.Count & " symbols, " & Rules.Count & " rules.")
     End Function
 
 #End Region

@@ -296,13 +296,8 @@ Partial Public Module Builder
             Current += 1
         Loop
 
-        If Log.Skip(Errors).Any(Function(E) E.Kind = LogKind.Error) Then
-            Stage = BuildStage.DFAError
-            Return False
-        End If
-        AddLog(LogKind.Success, LogSection.DFA, "The DFA tables were created: " & DFAStates.Count & " states, " & CharSets.Count & " character sets.")
-        Stage = BuildStage.Complete
-        Return True
+        Return FinishStep(Errors, BuildStage.DFAError, BuildStage.Complete, LogSection.DFA, _
+                          "The DFA tables were created: " & DFAStates.Count & " states, " & CharSets.Count & " character sets.")
     End Function
 
 #End Region

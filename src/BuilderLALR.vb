@@ -195,13 +195,8 @@ Partial Public Module Builder
             Table.Actions.Sort(Function(A, B) A.Symbol.Index.CompareTo(B.Symbol.Index))
         Next
 
-        If Log.Skip(Errors).Any(Function(E) E.Kind = LogKind.Error) Then
-            Stage = BuildStage.LALRError
-            Return False
-        End If
-        AddLog(LogKind.Success, LogSection.LALR, "The LALR tables were created: " & LALRStates.Count & " states.")
-        Stage = BuildStage.LALRReady
-        Return True
+        Return FinishStep(Errors, BuildStage.LALRError, BuildStage.LALRReady, LogSection.LALR, _
+                          "The LALR tables were created: " & LALRStates.Count & " states.")
     End Function
 
 #End Region
