@@ -24,12 +24,6 @@ Public Class CharSet
         Return Result
     End Function
 
-    Public ReadOnly Property IsEmpty() As Boolean
-        Get
-            Return Ranges.Count = 0
-        End Get
-    End Property
-
     Public Function Contains(ByVal Code As Integer) As Boolean
         Return Ranges.Any(Function(R) Code >= R.Key And Code <= R.Value)
     End Function
@@ -66,10 +60,6 @@ Public Class CharSet
 
     Public Function Difference(ByVal Other As CharSet) As CharSet
         Return Combine(Me, Other, Function(InA, InB) InA And Not InB)
-    End Function
-
-    Public Function Intersect(ByVal Other As CharSet) As CharSet
-        Return Combine(Me, Other, Function(InA, InB) InA And InB)
     End Function
 
     Public Overrides Function Equals(ByVal Other As Object) As Boolean

@@ -77,12 +77,6 @@ Public Class CodeBox
         End Get
     End Property
 
-    Public ReadOnly Property SelectionLength() As Integer
-        Get
-            Return m_Text.SelectedText.Length
-        End Get
-    End Property
-
 #End Region
 
 #Region " Find and bookmarks "
