@@ -158,6 +158,16 @@ Public Module Builder
     End Sub
 
     ''' <summary>
+    ''' Begins a step: drops the log entries that earlier runs of it, and of the steps after it,
+    ''' left.
+    ''' </summary>
+    ''' <returns>The log's length, for FinishStep.</returns>
+    Private Function BeginStep(ByVal Section As LogSection) As Integer
+        Log.RemoveAll(Function(E) E.Section >= Section)
+        Return Log.Count
+    End Function
+
+    ''' <summary>
     ''' Ends a step: it fails where the log has gained an error since it began, else it logs its
     ''' success.
     ''' </summary>
@@ -286,6 +296,7 @@ Public Module Builder
                                   Found = New Symbol With {.Name = Name, .Kind = SymbolKind.Terminal, .Line = Line}
                                   If TerminalDefs.ContainsKey(Name) Then
                                       Found.Pattern = TerminalDefs(Name).Value
+                                      Found.Line = TerminalDefs(Name).Key
                                   Else
                                       Found.Pattern = "'" & Name.Replace("'", "''") & "'"
                                       Found.IsLiteral = True
@@ -322,7 +333,10 @@ Public Module Builder
                 HasRules.Add(Head)
                 Dim Current As New Rule With {.Head = Head}
                 RuleList.Add(Current)
-                For Each Token As String In SplitTokens(Value)
+                Dim Tokens As List(Of String) = SplitTokens(Value)
+                Dim Position As Integer = 0
+                Do While Position < Tokens.Count
+                    Dim Token As String = Tokens(Position)
                     If Token = "|" Then
                         Current = New Rule With {.Head = Head}
                         RuleList.Add(Current)
@@ -331,15 +345,26 @@ Public Module Builder
                     ElseIf Token.StartsWith("'") And Token.Length >= 2 Then
                         Current.Body.Add(GetTerminal(Token.Substring(1, Token.Length - 2).Replace("''", "'"), Line))
                     Else
-                        Current.Body.Add(GetTerminal(Token, Line))
+                        ' The longest run of words that names a defined terminal is that terminal.
+                        Dim Words As Integer = 1
+                        For Count As Integer = 2 To Tokens.Count - Position
+                            If Not Regex.IsMatch(Tokens(Position + Count - 1), "^[A-Za-z0-9_.\-]+$") Then Exit For
+                            If TerminalDefs.ContainsKey(String.Join(" ", Tokens.GetRange(Position, Count))) Then Words = Count
+                        Next
+                        Current.Body.Add(GetTerminal(String.Join(" ", Tokens.GetRange(Position, Words)), Line))
+                        Position += Words - 1
                     End If
-                Next
+                    Position += 1
+                Loop
             End If
         Next
 
         ' Whitespace is noise, and is {Whitespace}+ where the grammar does not define it.
         Dim Space As Symbol = GetTerminal("Whitespace", 0)
-        If Not TerminalDefs.ContainsKey("Whitespace") Then Space.Pattern = "{Whitespace}+"
+        If Not TerminalDefs.ContainsKey("Whitespace") Then
+            Space.Pattern = "{Whitespace}+"
+            Space.IsLiteral = False
+        End If
         For Each Item As Symbol In Terminals
             Select Case Item.Name.ToLowerInvariant()
                 Case "whitespace" : Item.Kind = SymbolKind.Noise

@@ -217,7 +217,7 @@ Partial Public Module Builder
     Public Function CreateDFA() As Boolean
         DFAStates.Clear()
         CharSets.Clear()
-        Dim Errors As Integer = Log.Count
+        Dim Errors As Integer = BeginStep(LogSection.DFA)
         Dim Automaton As New Nfa
         Dim Root As Integer = Automaton.NewState()
         For Each Item As Symbol In Symbols.Where(Function(S) S.Kind <> SymbolKind.Nonterminal And S.Kind <> SymbolKind.End And S.Kind <> SymbolKind.Error)

@@ -43,7 +43,7 @@ Partial Public Module Builder
     ''' <returns>False when two actions meet on one symbol of a state.</returns>
     Public Function CreateLALR() As Boolean
         LALRStates.Clear()
-        Dim Errors As Integer = Log.Count
+        Dim Errors As Integer = BeginStep(LogSection.LALR)
         Dim StartName As String = GetParameter("Start Symbol").Trim().TrimStart("<"c).TrimEnd(">"c)
         Dim Start As Symbol = FindSymbol(StartName, SymbolKind.Nonterminal)
         Dim EOF As Symbol = Symbols(0)

@@ -30,6 +30,7 @@ Public Class BuilderUIMainForm
 #Region " Search "
 
     Private Sub menuSearchFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles menuSearchFind.Click, tsbSearchFind.Click
+        BuilderUI.frmGrammar.Show()
         BuilderUI.frmGrammar.Activate()
         Dim Find As New BuilderUIFind
         Find.Show(Me)

@@ -16,6 +16,9 @@ Public Class BuilderUITableForm
         Me.tblData.Dock = DockStyle.Fill
         Me.tblData.BorderStyle = Windows.Forms.BorderStyle.Fixed3D
         Me.tblData.Mode = CodeTable.SelectionMode.Highlight
+        Me.tblData.ColumnPadding = 5
+        Me.tblData.Font = New Font("Arial", 9.0!)
+        Me.tblData.HeaderPadding = 4
         For Index As Integer = 0 To Columns.Length - 1 Step 2
             Me.tblData.Columns.Add(New CodeTable.Column(Columns(Index), CodeTable.ColumnAlign.Left, , Columns(Index + 1), True, True))
         Next

@@ -3,6 +3,7 @@
 ''' </summary>
 Public Class BuilderUITestForm
     Inherits System.Windows.Forms.Form
+    Implements BuilderUI.IUpdateForm
 
     Friend WithEvents txtTest As CodeBox
     Friend WithEvents tblParse As CodeTable
@@ -16,7 +17,8 @@ Public Class BuilderUITestForm
     Public Sub New()
         MyBase.New()
         Me.txtTest = New CodeBox With {.Dock = DockStyle.Top, .Height = 140}
-        Me.tblParse = New CodeTable With {.Dock = DockStyle.Fill, .BorderStyle = Windows.Forms.BorderStyle.Fixed3D}
+        Me.tblParse = New CodeTable With {.Dock = DockStyle.Fill, .BorderStyle = Windows.Forms.BorderStyle.Fixed3D, _
+                                          .ColumnPadding = 5, .Font = New Font("Arial", 9.0!), .HeaderPadding = 4}
         Me.tblParse.Columns.Add(New CodeTable.Column("Action", CodeTable.ColumnAlign.Left, , 100, True, True))
         Me.tblParse.Columns.Add(New CodeTable.Column("Value", CodeTable.ColumnAlign.Left, , 300, True, True))
         Me.lblStatus = New Label With {.Dock = DockStyle.Bottom, .Height = 20}
@@ -92,6 +94,21 @@ Public Class BuilderUITestForm
         m_Parser = Nothing
         Me.lblStatus.Text = ""
     End Sub
+
+#Region " IUpdateForm Methods "
+
+    Public Sub RefreshControls() Implements BuilderUI.IUpdateForm.RefreshControls
+
+    End Sub
+
+    ''' <summary>
+    ''' The tables have changed: the parse ends, so the next Step or Parse All starts over.
+    ''' </summary>
+    Public Sub UpdateData() Implements BuilderUI.IUpdateForm.UpdateData
+        Abort()
+    End Sub
+
+#End Region
 
     Private Sub tmrParse_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrParse.Tick
         For Index As Integer = 1 To 20

@@ -194,7 +194,7 @@ Public Class CodeBox
     End Sub
 
     Public Sub Paste()
-        m_Text.Paste()
+        m_Text.Paste(DataFormats.GetFormat(DataFormats.UnicodeText))
     End Sub
 
     ''' <summary>

@@ -61,6 +61,10 @@ Public Class BuilderTests
         Assert.Equal({"The grammar has no ""Start Symbol"". @0"}, Errors())
         Assert.False(Builder.AnalyzeGrammar("""Start Symbol"" = <X>" & vbLf & "<S> ::= a"))
         Assert.Equal("The start symbol <X> has no rules. @0", Errors()(0))
+
+        ' A terminal's expression is placed at its definition, not at its first use.
+        Assert.False(Builder.AnalyzeGrammar("""Start Symbol"" = <S>" & vbLf & "<S> ::= Num" & vbLf & "Num = {Digitz}+"))
+        Assert.Equal({"The set {Digitz} is used but not defined. @3"}, Errors())
     End Sub
 
     <Fact>
@@ -76,6 +80,8 @@ Public Class BuilderTests
     Public Sub LALRConflictsAreLoggedWithStateAndSymbol()
         Assert.True(Builder.AnalyzeGrammar("""Start Symbol"" = <E>" & vbLf & "<E> ::= <E> '+' <E> | n"))
         Assert.False(Builder.CreateLALR())
+        ' Run again, the step replaces its own entries.
+        Assert.False(Builder.CreateLALR())
         Assert.StartsWith("Shift-Reduce conflict in state 4 on '+'", Errors().Single())
         Assert.Equal(Builder.BuildStage.LALRError, Builder.Stage)
 
@@ -90,6 +96,10 @@ Public Class BuilderTests
         Dim Tokens = From S In Parse("let + letter * 12.5 + LET") Where S.Kind = Builder.ParseEvent.TokenRead Select S.Symbol.ToString() & "=" & S.Text
         Assert.Equal({"let=let", "'+'=+", "Id=letter", "'*'=*", "Number=12.5", "'+'=+", "let=LET", "EOF="}, Tokens)
         Assert.NotEmpty(Builder.CharSets)
+
+        ' A run of words that names a terminal is that terminal.
+        Assert.True(Build("""Start Symbol"" = <S>" & vbLf & "Hex Number = '&H' {Digit}+" & vbLf & "<S> ::= Hex Number"))
+        Assert.Equal(Builder.ParseEvent.Accept, Parse("&H12").Last().Kind)
     End Sub
 
     <Fact>
@@ -103,6 +113,13 @@ Public Class BuilderTests
         Assert.False(Builder.CreateDFA())
         Assert.Equal("The terminal A matches empty text. @2", Errors().Single())
         Assert.Equal(Builder.BuildStage.DFAError, Builder.Stage)
+
+        ' The default Whitespace is no literal: it ties with another terminal, and a literal wins.
+        Assert.True(Builder.AnalyzeGrammar("""Start Symbol"" = <S>" & vbLf & "NewLine = {CR}{LF} | {LF}" & vbLf & "<S> ::= a NewLine b"))
+        Assert.False(Builder.CreateDFA())
+        Assert.Contains("DFA state 2 accepts both Whitespace and NewLine. @2", Errors())
+        Assert.True(Build("""Start Symbol"" = <S>" & vbLf & "<S> ::= a ' ' b"))
+        Assert.Equal(Builder.ParseEvent.Accept, Parse("a b").Last().Kind)
 
         Assert.True(Build("""Start Symbol"" = <S>" & vbLf & """Case Sensitive"" = True" & vbLf & "<S> ::= let"))
         Assert.Equal(Builder.ParseEvent.LexicalError, Parse("LET").Last().Kind)

@@ -49,6 +49,25 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub CutCopyPasteAndDeleteEditTheGrammar()
+        m_Editor.Text = "<A> ::= a b"
+        m_Editor.SelectRange(8, 2)
+        m_Main.menuEditCut.PerformClick()
+        Assert.Equal("<A> ::= b", m_Editor.Text)
+        m_Editor.SelectRange(9, 0)
+        m_Main.tsbEditPaste.PerformClick()
+        Assert.Equal("<A> ::= ba ", m_Editor.Text)
+        m_Editor.SelectRange(0, 3)
+        m_Main.tsbEditCopy.PerformClick()
+        m_Editor.SelectRange(11, 0)
+        m_Main.menuEditPaste.PerformClick()
+        Assert.Equal("<A> ::= ba <A>", m_Editor.Text)
+        m_Editor.SelectRange(3, 5)
+        m_Main.tsbEditDelete.PerformClick()
+        Assert.Equal("<A>ba <A>", m_Editor.Text)
+    End Sub
+
+    <Fact>
     Public Sub LineCommandsChangeTheSelectedLines()
         m_Editor.Text = "<A> ::= a" & vbLf & "| b" & vbLf & "Id = {Letter}+"
         m_Editor.SelectRange(2, 12)

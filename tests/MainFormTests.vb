@@ -49,7 +49,9 @@ Public Class MainFormTests
     Public Sub FindSelectsHighlightsAndBookmarks()
         Dim Editor As CodeBox = BuilderUI.frmGrammar.txtGrammar
         Editor.Text = "<A> ::= a" & vbLf & "<B> ::= b" & vbLf & "<a> ::= <A> a"
+        BuilderUI.frmGrammar.Close()
         Dim Find As BuilderUIFind = OpenFind()
+        Assert.True(BuilderUI.frmGrammar.Visible)
 
         Find.txtFind.Text = "<a>"
         Find.btnFindNext.PerformClick()
@@ -88,6 +90,31 @@ Public Class MainFormTests
         Dim Table As CodeTable = Child.Controls.OfType(Of CodeTable)().Single()
         Return Enumerable.Range(0, Table.Rows.Count).Select(Function(R) String.Join("|", Enumerable.Range(0, Table.Columns.Count).Select(Function(C) Table.Rows(R, C)))).ToArray()
     End Function
+
+    ''' <summary>
+    ''' Drags the edge of a table's first column title 30 pixels to the right.
+    ''' </summary>
+    ''' <returns>How much wider the column became.</returns>
+    Private Shared Function DragFirstTitleEdge(ByVal Table As CodeTable) As Integer
+        Dim Picture As PictureBox = Table.Controls.OfType(Of PictureBox)().Single()
+        Dim Raise = Sub(Name As String, X As Integer) GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                                                      .Invoke(Picture, {New MouseEventArgs(MouseButtons.Left, 1, X, 5, 0)})
+        Dim Width As Integer = Table.Columns(0).Width
+        Dim Edge As Integer = Table.Columns(0).OffsetRight
+        Raise("OnMouseDown", Edge)
+        Raise("OnMouseMove", Edge + 30)
+        Raise("OnMouseUp", Edge + 30)
+        Return Table.Columns(0).Width - Width
+    End Function
+
+    <Fact>
+    Public Sub TableWindowsHaveTitlesWhoseEdgesWidenAColumn()
+        m_Main.tsbShowSymbols.PerformClick()
+        Dim Symbols As BuilderUITableForm = m_Main.MdiChildren.OfType(Of BuilderUITableForm)().Single()
+        Assert.Equal(30, DragFirstTitleEdge(Symbols.tblData))
+        m_Main.tsbTestShow.PerformClick()
+        Assert.Equal(30, DragFirstTitleEdge(m_Main.m_Test.tblParse))
+    End Sub
 
     <Fact>
     Public Sub AnalysisFillsTheWindowsAndThePanel()
@@ -165,6 +192,21 @@ Public Class MainFormTests
         Assert.True(Test.tblParse.Rows.Count > Paused)
         Assert.Equal("Accept|", Rows("Test").Last())
         Assert.Equal("The text was accepted.", Test.lblStatus.Text)
+    End Sub
+
+    <Fact>
+    Public Sub AStepAfterARebuildStartsANewParse()
+        BuilderUI.frmGrammar.txtGrammar.Text = """Start Symbol"" = <S>" & vbLf & "<S> ::= x y z w"
+        m_Main.menuProjectCreateDFA.PerformClick()
+        m_Main.menuWindowTest.PerformClick()
+        m_Main.m_Test.txtTest.Text = "x y z w"
+        For Count As Integer = 1 To 7
+            m_Main.tsbTestStep.PerformClick()
+        Next
+        BuilderUI.frmGrammar.txtGrammar.Text = """Start Symbol"" = <S>" & vbLf & "<S> ::= x"
+        m_Main.menuProjectCreateDFA.PerformClick()
+        m_Main.menuTestStep.PerformClick()
+        Assert.Equal({"Token Read|x 'x'"}, Rows("Test"))
     End Sub
 
 End Class
