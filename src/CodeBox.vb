@@ -193,6 +193,9 @@ Public Class CodeBox
         m_Text.Copy()
     End Sub
 
+    ''' <summary>
+    ''' Pastes the clipboard's plain text: its rich text would add a line break.
+    ''' </summary>
     Public Sub Paste()
         m_Text.Paste(DataFormats.GetFormat(DataFormats.UnicodeText))
     End Sub
