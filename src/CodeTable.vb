@@ -381,8 +381,8 @@ Partial Public Class CodeTable
 
         Public Sub Insert(ByVal Index As Integer, ByRef R As CodeTable.Row)
             R.Owner = Me.Owner
-            Me.NotifyOwnerAdd(Index)
             Me.m_List.Insert(Index, R)
+            Me.NotifyOwnerAdd(Index)
         End Sub
 
         Default Public Property Text(ByVal Row As Integer, ByVal Column As Integer) As String
@@ -442,6 +442,10 @@ Partial Public Class CodeTable
         Friend Sub Remove(ByVal R As CodeTable.Row)
             Me.m_List.Remove(R)
         End Sub
+
+        Friend Function Contains(ByVal R As CodeTable.Row) As Boolean
+            Return Me.m_List.Contains(R)
+        End Function
 
     End Class
 
@@ -733,6 +737,7 @@ Partial Public Class CodeTable
 
         Public Function Add(ByVal value As CodeTable.Column) As Integer
             Dim Col As CodeTable.Column
+            Dim i As Integer
 
             ' An already owned column is copied rather than shared.
             If value.Owner Is Nothing Then
@@ -743,15 +748,15 @@ Partial Public Class CodeTable
 
             Col.Owner = Me.Owner
 
-            ' Both operands are evaluated, so Owner must be set before Add is called.
-            If Col.Font Is Nothing And Me.Owner.Font IsNot Nothing Then
+            If Col.Font Is Nothing AndAlso Me.Owner IsNot Nothing AndAlso Me.Owner.Font IsNot Nothing Then
                 Col.Font = Me.Owner.Font
             End If
 
             ' InnerList.Add bypasses CollectionBase's OnInsertComplete hook, so the owner is
-            ' notified here explicitly.
+            ' notified here explicitly, once the column is in the list.
+            i = Me.InnerList.Add(Col)
             Me.NotifyOwner()
-            Return Me.InnerList.Add(Col)
+            Return i
         End Function
 
         Default Public Property Item(ByVal Index As Integer) As CodeTable.Column
@@ -907,8 +912,10 @@ Partial Public Class CodeTable
                     .SetSelected(False)
 
                 Case CodeTable.SelectionMode.Highlight
-                    If Clicked = True Then
+                    If Clicked = True Or .Selected Then
                         Me.SelectSingleRow(R)
+                    Else
+                        Me.m_SelectedRows.Remove(R)
                     End If
 
                 Case CodeTable.SelectionMode.Toggle
@@ -920,7 +927,9 @@ Partial Public Class CodeTable
                     ' keeps nothing selected, 1 behaves like single selection, and at the limit a
                     ' new selection is refused.
                     If .Selected Then
-                        If Me.m_SelectMax = 0 Then
+                        If Me.m_SelectedRows.Contains(R) Then
+                            ' Already counted; a colour or cell of a selected row changed.
+                        ElseIf Me.m_SelectMax = 0 Then
                             .SetSelected(False)
                         ElseIf Me.m_SelectMax = 1 Then
                             Me.SelectSingleRow(R)
@@ -1488,6 +1497,8 @@ Partial Public Class CodeTable
         Me.m_HeaderPadding = 4
         Me.m_RowPadding = 4
         Me.m_ColumnPadding = 4
+        Me.ComputeHeaderHeight()
+        Me.ComputeRowHeight()
 
         Me.m_SelectMode = CodeTable.SelectionMode.Highlight
         ' -1 means no column is being resized.
@@ -1741,11 +1752,11 @@ Partial Public Class CodeTable
         If Not Me.IsRowVisible(Row) Then
             If Me.m_RowsDisplayed >= Me.m_Rows.Count Then
                 Me.m_RowStart = 0
+            ElseIf Row < Me.m_RowStart Then
+                Me.m_RowStart = Row
             Else
-                ' The target depends only on the row count, not on Row: the view jumps to the last
-                ' page. ComputeBoundries then clamps RowStart; with 100 rows and 9 displayed, 92
-                ' becomes 91.
-                Me.m_RowStart = Me.m_Rows.Count - Me.m_RowsDisplayed + 1
+                ' Row becomes the last one on the page.
+                Me.m_RowStart = Row - Me.m_RowsDisplayed + 1
             End If
             If Me.m_Populating Then Exit Sub
             Me.RefreshTable()
@@ -2006,7 +2017,7 @@ Partial Public Class CodeTable
             ' With the default of 0, Toggle mode keeps no row selected. A value of 1 makes Toggle
             ' behave like Highlight.
             Me.m_SelectMax = value
-            Me.m_SelectedRows.Clear()
+            Me.ClearAllSelected()
             Me.RefreshTable()
         End Set
     End Property

@@ -530,7 +530,7 @@ Partial Public Class TorrolinLayoutTable
             ' increment 8, Y 21 gives 16 and Y -3 gives -8.
             NewPosition = CInt(Int(Y / m_ResizeIncrement) * m_ResizeIncrement)
             ' The change is measured from the last accepted position. The first move is measured
-            ' from the raw MouseDown point, which is not snapped.
+            ' from the MouseDown point, snapped the same way.
             Change = NewPosition - m_ResizeY
             ' And does not short-circuit, so ResizeGridItem is called even when Change is 0.
             If Change <> 0 And m_Rows.ResizeGridItem(m_ResizeRow, CInt(Change)) Then
@@ -627,6 +627,7 @@ Partial Public Class TorrolinLayoutTable
         m_RowLines.ReDimension(m_Rows.Count())
         Dim Cell As TorrolinLayoutCell
         Dim Span As Integer
+        Dim Across As Integer
         Dim Index As Integer
 
         For Index = 0 To m_Rows.Count() - 1
@@ -650,12 +651,16 @@ Partial Public Class TorrolinLayoutTable
                 Cell = DirectCast(Controls(Index), TorrolinLayoutCell)
                 If Cell.RowSpan > 1 Then
                     For Span = 0 To Cell.RowSpan - 2
-                        m_RowLines(Cell.Row + Span).RemovePoint(Cell.Column)
+                        For Across = 0 To Cell.ColumnSpan - 1
+                            m_RowLines(Cell.Row + Span).RemovePoint(CShort(Cell.Column + Across))
+                        Next Across
                     Next Span
                 End If
                 If Cell.ColumnSpan > 1 Then
                     For Span = 0 To Cell.ColumnSpan - 2
-                        m_ColumnLines(Cell.Column + Span).RemovePoint(Cell.Row)
+                        For Across = 0 To Cell.RowSpan - 1
+                            m_ColumnLines(Cell.Column + Span).RemovePoint(CShort(Cell.Row + Across))
+                        Next Across
                     Next Span
                 End If
             End If
@@ -822,13 +827,13 @@ Partial Public Class TorrolinLayoutTable
         Row = m_Rows.FindResizeGridItem(e.Y, m_RowSpacing)
         If Row <> -1 Then
             m_ResizeRow = Row
-            m_ResizeY = e.Y
+            m_ResizeY = Int(e.Y / m_ResizeIncrement) * m_ResizeIncrement
         End If
 
         Col = m_Columns.FindResizeGridItem(e.X, m_ColumnSpacing)
         If Col <> -1 Then
             m_ResizeCol = Col
-            m_ResizeX = e.X
+            m_ResizeX = Int(e.X / m_ResizeIncrement) * m_ResizeIncrement
         End If
 
     End Sub

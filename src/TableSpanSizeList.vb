@@ -34,8 +34,8 @@ Friend Class TableSpanSizeList
 
     ''' <summary>
     ''' Sizes and places every item. Fixed items take their units, Percent items their share of the
-    ''' inside size, AutoSize items their minimum; each then adds the user's lasting adjustment and
-    ''' keeps at least its minimum. What is left over is shared out among the AutoSize items.
+    ''' inside size, AutoSize items their minimum, and what is left over is shared out among the
+    ''' AutoSize items. Each then adds the user's lasting adjustment and keeps at least its minimum.
     ''' </summary>
     Public Sub CalculateSizes(ByVal InsideSize As Integer, ByVal Offset As Integer, ByVal Spacing As Integer)
         Dim Used As Integer = 0
@@ -51,7 +51,7 @@ Friend Class TableSpanSizeList
                     Item.CalcSize = 0
                     AutoItems.Add(Item)
             End Select
-            Item.Size = Math.Max(Item.CalcSize + Item.Offset, Item.MinSize)
+            Item.Size = Math.Max(Item.CalcSize, Item.MinSize)
             Used += Item.Size
         Next
 
@@ -67,6 +67,7 @@ Friend Class TableSpanSizeList
 
         Dim Position As Integer = Offset
         For Each Item As TableSpanSize In m_Items
+            Item.Size = Math.Max(Item.Size + Item.Offset, Item.MinSize)
             Item.CanShrink = Item.Size > Item.MinSize
             Item.Start = Position
             Item.Ending = Position + Item.Size

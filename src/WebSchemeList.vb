@@ -12,6 +12,6 @@ Public Class WebSchemeList : Inherits ArrayList
         End Set
     End Property
     Public Overloads Function Add(ByVal Item As WebScheme) As Integer
-        MyBase.Add([Item])
+        Return MyBase.Add([Item])
     End Function
 End Class

@@ -117,6 +117,58 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub TableRowsSelectInsertAndScrollAsAsked()
+        Dim Fresh As New CodeTable
+        Assert.Equal(0, DragFirstTitleEdge(Fresh))
+        Fresh.Columns.Add(New CodeTable.Column("A", CodeTable.ColumnAlign.Left, , 80, True, True))
+        Assert.Equal(79, Fresh.Columns(0).OffsetRight)
+        Assert.Equal(30, DragFirstTitleEdge(Fresh))
+
+        BuilderUI.frmGrammar.txtGrammar.Text = BuilderTests.Expressions
+        m_Main.menuWindowSymbols.PerformClick()
+        m_Main.btnContinue.PerformClick()
+        Dim Table As CodeTable = m_Main.MdiChildren.OfType(Of BuilderUITableForm)().Single().tblData
+        Dim Width As Integer = Table.Columns(1).Width
+        Table.Rows.Insert(0, New CodeTable.Row("0", New String("x"c, 80), "Terminal"))
+        Assert.True(Table.Columns(1).Width > Width)
+        Table.EnsureRowVisible(Table.Rows.Count - 1)
+        Table.EnsureRowVisible(1)
+        Assert.Equal(1, Table.Controls.OfType(Of VScrollBar)().Single().Value)
+
+        Table.Rows.Item(2).Selected = True
+        Table.Rows.Item(3).Selected = True
+        Assert.False(Table.Rows.Item(2).Selected)
+        Assert.Equal(1, Table.SelectedRows.Count)
+        Table.Mode = CodeTable.SelectionMode.Toggle
+        Table.SelectMax = 2
+        Table.Rows.Item(2).Selected = True
+        Table.Rows.Item(2).BackColor = Color.Yellow
+        Assert.Equal(1, Table.SelectedRows.Count)
+        Table.SelectMax = 3
+        Assert.False(Table.Rows.Item(2).Selected)
+    End Sub
+
+    <Fact>
+    Public Sub StatePanelRowGapMovesByWholeIncrements()
+        For Each Cell As TorrolinLayoutCell In {m_Main.cellTitle, m_Main.cellContinue, m_Main.cellDescription}
+            Cell.HeightResizable = True
+        Next
+        m_Main.ltStateWizard.Dock = DockStyle.None
+        m_Main.ltStateWizard.Size = New Size(745, 160)
+        Dim Height As Integer = m_Main.cellTitle.Height
+        Dim Raise = Sub(Name As String, Y As Integer) GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+                                                      .Invoke(m_Main.ltStateWizard, {New MouseEventArgs(MouseButtons.Left, 1, 300, Y, 0)})
+        ' The increment is 8; the press lands a few pixels past a multiple of it.
+        Dim Press As Integer = m_Main.cellTitle.Bottom
+        Raise("OnMouseDown", Press)
+        Raise("OnMouseMove", Press + 1)
+        Assert.Equal(Height, m_Main.cellTitle.Height)
+        Raise("OnMouseMove", (Press \ 8 + 1) * 8)
+        Raise("OnMouseUp", 0)
+        Assert.Equal(Height + 8, m_Main.cellTitle.Height)
+    End Sub
+
+    <Fact>
     Public Sub AnalysisFillsTheWindowsAndThePanel()
         BuilderUI.frmGrammar.txtGrammar.Text = BuilderTests.Expressions
         Assert.Equal("Analyze the Grammar", m_Main.lblStateTitle.Text)

@@ -22,7 +22,7 @@ Public Class WebSchemeTests
     Public Sub CopyIsIndependentAndStartsUnmodified()
         Dim Schemes As New WebSchemeList
         Schemes.Add(New WebScheme With {.Name = "Night", .FileName = "night.cof", .Modified = True})
-        Schemes.Add(New WebScheme With {.Modified = True})
+        Assert.Equal(1, Schemes.Add(New WebScheme With {.Modified = True}))
         Schemes(0)("Text", "Back").Value = "0,0,0"
         Schemes(1).Copy(Schemes(0))
         Assert.Equal({"Night", "night.cof", "0,0,0"}, {Schemes(1).Name, Schemes(1).FileName, Schemes(1)("Text", "Back").Value})
