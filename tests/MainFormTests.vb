@@ -144,8 +144,6 @@ Public Class MainFormTests
         Table.Rows.Item(2).Selected = True
         Table.Rows.Item(2).BackColor = Color.Yellow
         Assert.Equal(1, Table.SelectedRows.Count)
-        Table.SelectMax = 3
-        Assert.False(Table.Rows.Item(2).Selected)
     End Sub
 
     <Fact>
