@@ -92,18 +92,24 @@ Public Class MainFormTests
     End Function
 
     ''' <summary>
+    ''' Raises a left-button mouse event on a control, as the mouse would.
+    ''' </summary>
+    Private Shared Sub RaiseMouse(ByVal Target As Control, ByVal Name As String, ByVal X As Integer, ByVal Y As Integer)
+        GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(Target, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
+    End Sub
+
+    ''' <summary>
     ''' Drags the edge of a table's first column title 30 pixels to the right.
     ''' </summary>
     ''' <returns>How much wider the column became.</returns>
     Private Shared Function DragFirstTitleEdge(ByVal Table As CodeTable) As Integer
         Dim Picture As PictureBox = Table.Controls.OfType(Of PictureBox)().Single()
-        Dim Raise = Sub(Name As String, X As Integer) GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                                                      .Invoke(Picture, {New MouseEventArgs(MouseButtons.Left, 1, X, 5, 0)})
         Dim Width As Integer = Table.Columns(0).Width
         Dim Edge As Integer = Table.Columns(0).OffsetRight
-        Raise("OnMouseDown", Edge)
-        Raise("OnMouseMove", Edge + 30)
-        Raise("OnMouseUp", Edge + 30)
+        RaiseMouse(Picture, "OnMouseDown", Edge, 5)
+        RaiseMouse(Picture, "OnMouseMove", Edge + 30, 5)
+        RaiseMouse(Picture, "OnMouseUp", Edge + 30, 5)
         Return Table.Columns(0).Width - Width
     End Function
 
@@ -154,15 +160,14 @@ Public Class MainFormTests
         m_Main.ltStateWizard.Dock = DockStyle.None
         m_Main.ltStateWizard.Size = New Size(745, 160)
         Dim Height As Integer = m_Main.cellTitle.Height
-        Dim Raise = Sub(Name As String, Y As Integer) GetType(Control).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                                                      .Invoke(m_Main.ltStateWizard, {New MouseEventArgs(MouseButtons.Left, 1, 300, Y, 0)})
+        Dim Panel As TorrolinLayoutTable = m_Main.ltStateWizard
         ' The increment is 8; the press lands a few pixels past a multiple of it.
         Dim Press As Integer = m_Main.cellTitle.Bottom
-        Raise("OnMouseDown", Press)
-        Raise("OnMouseMove", Press + 1)
+        RaiseMouse(Panel, "OnMouseDown", 300, Press)
+        RaiseMouse(Panel, "OnMouseMove", 300, Press + 1)
         Assert.Equal(Height, m_Main.cellTitle.Height)
-        Raise("OnMouseMove", (Press \ 8 + 1) * 8)
-        Raise("OnMouseUp", 0)
+        RaiseMouse(Panel, "OnMouseMove", 300, (Press \ 8 + 1) * 8)
+        RaiseMouse(Panel, "OnMouseUp", 300, 0)
         Assert.Equal(Height + 8, m_Main.cellTitle.Height)
     End Sub
 
