@@ -256,7 +256,7 @@ Partial Public Class TorrolinLayoutTable
             ' first column in a segment to the Ending of its last.
             Dim M As LineSegment
             For Y As Short = 0 To m_Rows.Count - 1
-                For X As Int16 = 0 To m_RowLines(Y).Count - 1
+                For X As Short = 0 To m_RowLines(Y).Count - 1
                     M = m_RowLines(Y)(X)
                     DrawResizeLineH(g, _
                         ShadowPen, LightPen, _
@@ -521,8 +521,6 @@ Partial Public Class TorrolinLayoutTable
     Private Sub HandleMouseMove(ByRef X As Single, ByRef Y As Single)
         Dim Change As Single
         Dim Changed As Boolean = False
-        Dim SuscepX As Boolean
-        Dim SuscepY As Boolean
         Dim NewPosition As Integer
 
         If m_ResizeRow <> -1 Then
@@ -539,7 +537,6 @@ Partial Public Class TorrolinLayoutTable
                 m_ResizeY = NewPosition
                 Changed = True
             End If
-            SuscepY = True
         End If
         If m_ResizeCol <> -1 Then
             NewPosition = CInt(Int(X / m_ResizeIncrement) * m_ResizeIncrement)
@@ -548,7 +545,6 @@ Partial Public Class TorrolinLayoutTable
                 m_ResizeX = NewPosition
                 Changed = True
             End If
-            SuscepX = True
         End If
 
         If Changed Then
@@ -678,9 +674,9 @@ Partial Public Class TorrolinLayoutTable
         Dim Width As Integer
         Dim Height As Integer
 
-        For Object1 As Short = 0 To Controls.Count() - 1
-            If TypeOf Controls.Item(CInt(Object1)) Is TorrolinLayoutCell Then
-                Dim CtrlCell As TorrolinLayoutCell = DirectCast(Controls(CInt(Object1)), TorrolinLayoutCell)
+        For Index As Short = 0 To Controls.Count() - 1
+            If TypeOf Controls.Item(Index) Is TorrolinLayoutCell Then
+                Dim CtrlCell As TorrolinLayoutCell = DirectCast(Controls(Index), TorrolinLayoutCell)
                 With CtrlCell
                     ' Cells whose Row or Column lies outside the grid are not moved or resized.
                     ' Neither are cells whose span works out to a size of zero or less.
@@ -702,7 +698,7 @@ Partial Public Class TorrolinLayoutTable
                     End If
                 End With
             End If
-        Next Object1
+        Next Index
 
     End Sub
 
@@ -715,23 +711,16 @@ Partial Public Class TorrolinLayoutTable
         Dim NewCursor As Cursor
         Dim SuscepX As Boolean
         Dim SuscepY As Boolean
-        Dim FindResult As Integer
 
         ' The hit test runs only while no row drag is active. During a drag the row counts as
         ' under the pointer wherever the mouse is.
         If m_ResizeRow = -1 Then
-            FindResult = CInt(Y)
-            SuscepY = (m_Rows.FindResizeGridItem(FindResult, m_RowSpacing) <> -1)
-            ' Y is ByRef, but the caller passes e.Y, so the written value goes to a temporary copy
-            ' and the event arguments are not changed.
-            Y = FindResult
+            SuscepY = (m_Rows.FindResizeGridItem(CInt(Y), m_RowSpacing) <> -1)
         Else
             SuscepY = True
         End If
         If m_ResizeCol = -1 Then
-            FindResult = CInt(X)
-            SuscepX = (m_Columns.FindResizeGridItem(FindResult, m_ColumnSpacing) <> -1)
-            X = FindResult
+            SuscepX = (m_Columns.FindResizeGridItem(CInt(X), m_ColumnSpacing) <> -1)
         Else
             SuscepX = True
         End If
@@ -769,29 +758,25 @@ Partial Public Class TorrolinLayoutTable
 
         ' Here we use the Controls property to properly figure out how
         ' our columns and rows will span.
-        For Object1 As Short = 0 To m_Rows.Count() - 1
-            m_Rows(Object1).Reset()
+        For Index As Short = 0 To m_Rows.Count() - 1
+            m_Rows(Index).Reset()
         Next
-        For Object1 As Short = 0 To m_Columns.Count() - 1
-            m_Columns(Object1).Reset()
+        For Index As Short = 0 To m_Columns.Count() - 1
+            m_Columns(Index).Reset()
         Next
-        Dim CellHeight As Integer
-        Dim CellWidth As Integer
-        For Object1 As Short = 0 To Controls.Count - 1
-            If TypeOf Controls(Object1) Is TorrolinLayoutCell Then
-                Cell = DirectCast(Controls.Item(Object1), TorrolinLayoutCell)
+        For Index As Short = 0 To Controls.Count - 1
+            If TypeOf Controls(Index) Is TorrolinLayoutCell Then
+                Cell = DirectCast(Controls.Item(Index), TorrolinLayoutCell)
                 ' Only cells spanning a single row or column feed the minimum sizes and options.
                 ' Spanning cells and cells outside the grid have no effect here.
                 If (Cell.RowSpan = 1) And (Cell.Row >= 0) And (Cell.Row < m_Rows.Count) Then
-                    CellHeight = Cell.GetMinHeight()
-                    m_Rows(Cell.Row).MergeOptions(Cell.RowOptions, CellHeight)
+                    m_Rows(Cell.Row).MergeOptions(Cell.RowOptions, Cell.GetMinHeight())
                 End If
                 If (Cell.ColumnSpan = 1) And (Cell.Column >= 0) And (Cell.Column < m_Columns.Count) Then
-                    CellWidth = Cell.GetMinWidth()
-                    m_Columns(Cell.Column).MergeOptions(Cell.ColumnOptions, CellWidth)
+                    m_Columns(Cell.Column).MergeOptions(Cell.ColumnOptions, Cell.GetMinWidth())
                 End If
             End If
-        Next Object1
+        Next Index
 
         ' Count is never below 1 through the public setters, so this check only matters if the
         ' lists were emptied some other way.
@@ -1025,7 +1010,7 @@ Partial Public Class TorrolinLayoutTable
                     Result = Counter
                     Found = True
                 Else
-                    Counter += CShort(1)
+                    Counter += 1
                 End If
             Loop
 
