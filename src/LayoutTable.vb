@@ -44,7 +44,7 @@ Partial Public Class TorrolinLayoutTable
     ''' </summary>
     Private m_ColumnLines As LineSegmentMultiList = New LineSegmentMultiList()
 
-    '<!--BEGIN SECTION: SPACING VARIABLES-->
+    '=BEGIN SECTION: SPACING VARIABLES
 
     ''' <summary>
     ''' The top coordinate of this control.
@@ -71,7 +71,7 @@ Partial Public Class TorrolinLayoutTable
     ''' </summary>
     Private m_Working As Integer = 0
 
-    '<!--END SECTION: SPACING VARIABLES-->
+    '=END SECTION: SPACING VARIABLES
 
     '=BEGIN SECTION: CELL RESIZE VARIABLES
 
@@ -103,7 +103,7 @@ Partial Public Class TorrolinLayoutTable
 
     '=END SECTION: LAYOUT VARIABLES
 
-    '=BEGIN SECTION: LAYOUT INFORMATION L-CONTEXT
+    '=BEGIN SECTION: LAYOUT INFORMATION
 
     ''' <summary>
     ''' <c>TableSpanSizeList</c> containing the information regarding any 
@@ -127,7 +127,7 @@ Partial Public Class TorrolinLayoutTable
     ''' </remarks>
     Private m_Rows As TableSpanSizeList = New TableSpanSizeList()
 
-    '=END SECTION: LAYOUT INFORMATION L-CONTEXT
+    '=END SECTION: LAYOUT INFORMATION
 
     '=END SECTION: PRIVATE MEMBERS
 

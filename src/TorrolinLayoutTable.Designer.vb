@@ -11,7 +11,7 @@ Partial Public Class TorrolinLayoutTable
 
     Private components As System.ComponentModel.IContainer
 
-    '=BEGIN SECTION: DIS-POSE METHOD
+    '=BEGIN SECTION: DISPOSE METHOD
 
     ''' <summary>
     ''' Cleans up any resource being used.
@@ -27,7 +27,7 @@ Partial Public Class TorrolinLayoutTable
         End Try
     End Sub
 
-    '=END SECTION: DIS-POSE METHOD
+    '=END SECTION: DISPOSE METHOD
 
     '=BEGIN SECTION: COMPONENT DESIGNER GENERATED CODE
 
