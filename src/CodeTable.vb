@@ -117,7 +117,7 @@ Partial Public Class CodeTable
         Dim Rect As RectangleF
 
         ''' <summary>
-        ''' Clockwise or counter-clockwise?
+        ''' Left to right, or right to left from the right edge
         ''' </summary>
         ''' <remarks></remarks>
         Dim Direction As DirectionConfig
@@ -1151,7 +1151,6 @@ Partial Public Class CodeTable
 
         If Not Config.DrawText Then Exit Sub
 
-        ' Validate the direction
         Width = Config.Rect.Width
 
         Select Case Config.Direction
@@ -1162,9 +1161,6 @@ Partial Public Class CodeTable
                     .Width = Width
                     .Height = Config.Rect.Height
                 End With
-
-                ' Calculate the width of the string sub-section
-                CharWidth = g.MeasureString(Text, MyBase.Font, MEASURE_MAX, Me.m_TextFormat).Width
 
                 g.DrawString(Text, DrawFont, Style.ForeBrush, r, Me.m_TextFormat)
 
@@ -1306,8 +1302,8 @@ Partial Public Class CodeTable
         If g Is Nothing Then Exit Sub
 
         Dim Index As Integer
-        Dim UserColumnSize As Integer
-        Dim UserY As Integer
+        Dim ColumnRight As Integer
+        Dim RowY As Integer
 
         ' First clear the table background
         g.Clear(Me.m_TableBackColor)
@@ -1320,37 +1316,37 @@ Partial Public Class CodeTable
         If Me.m_RowHeight >= 1 Then
             ' Draw each of the rows
             Index = Me.m_RowStart
-            UserY = Me.m_HeaderHeight
+            RowY = Me.m_HeaderHeight
 
             ' Rows are drawn only down to the bottom of the clip region, so off-screen rows cost
             ' nothing.
-            Do While UserY <= g.ClipBounds.Bottom And Index < Me.m_Rows.Count
-                Me.DrawRow(g, Index, UserY)
-                UserY += Me.m_RowHeight
+            Do While RowY <= g.ClipBounds.Bottom And Index < Me.m_Rows.Count
+                Me.DrawRow(g, Index, RowY)
+                RowY += Me.m_RowHeight
                 Index += 1
             Loop
 
             ' Draw the background row lines
-            UserY = Me.m_HeaderHeight
+            RowY = Me.m_HeaderHeight
             ' The line is drawn after incrementing, so the first grid line sits under the first
             ' row and the last one lands just past the bottom edge.
-            Do While UserY <= picTable.ClientRectangle.Bottom
-                UserY += Me.m_RowHeight
+            Do While RowY <= picTable.ClientRectangle.Bottom
+                RowY += Me.m_RowHeight
                 g.DrawLine(Me.m_GridRowColor.Pen, _
                             0, _
-                            UserY, _
+                            RowY, _
                             Me.picTable.ClientRectangle.Width, _
-                            UserY)
+                            RowY)
             Loop
 
             ' Draw background column lines
-            UserColumnSize = -Me.m_ColumnOffsetX
+            ColumnRight = -Me.m_ColumnOffsetX
             For Index = 0 To Me.m_Columns.Count - 1
-                UserColumnSize += Me.m_Columns.Item(Index).Width
+                ColumnRight += Me.m_Columns.Item(Index).Width
                 g.DrawLine(Me.m_GridColumnColor.Pen, _
-                            UserColumnSize, _
+                            ColumnRight, _
                             Me.m_HeaderHeight, _
-                            UserColumnSize, _
+                            ColumnRight, _
                             Me.picTable.ClientRectangle.Height)
             Next
         End If
@@ -1359,14 +1355,14 @@ Partial Public Class CodeTable
         g.DrawLine(Me.m_HeaderBorderColor.Pen, 0, Me.m_HeaderHeight, _
                     Me.picTable.ClientRectangle.Width, Me.m_HeaderHeight)
 
-        UserColumnSize = -Me.m_ColumnOffsetX
+        ColumnRight = -Me.m_ColumnOffsetX
         For Index = 0 To Me.m_Columns.Count - 1
-            UserColumnSize += Me.m_Columns.Item(Index).Width
+            ColumnRight += Me.m_Columns.Item(Index).Width
             ' Draw Border for header
             g.DrawLine(Me.m_HeaderBorderColor.Pen, _
-                        UserColumnSize, _
+                        ColumnRight, _
                         0, _
-                        UserColumnSize, _
+                        ColumnRight, _
                         Me.m_HeaderHeight)
         Next
 
@@ -1397,7 +1393,7 @@ Partial Public Class CodeTable
         Dim Plain As Boolean
         Dim R As CodeTable.Row
         Dim UsedStyle As TextStyle
-        Dim UserX As Integer
+        Dim ColumnX As Integer
 
         R = Me.m_Rows.Item(Index)
 
@@ -1420,27 +1416,27 @@ Partial Public Class CodeTable
             Plain = False
         End If
 
-        UserX = -Me.m_ColumnOffsetX
+        ColumnX = -Me.m_ColumnOffsetX
 
         i = 0
         ' Columns left of the clip region are skipped and the loop stops at the first column past
         ' its right edge.
-        Do While UserX < g.ClipBounds.Right And i < Me.m_Columns.Count
+        Do While ColumnX < g.ClipBounds.Right And i < Me.m_Columns.Count
             Col = Me.m_Columns.Item(i)
 
-            If (UserX + Col.Width) > g.ClipBounds.Left Then
+            If (ColumnX + Col.Width) > g.ClipBounds.Left Then
                 Me.DrawCell(g, _
                             R(i), _
                             Col, _
                             UsedStyle, _
                             Plain, _
                             DrawTop, _
-                            UserX, _
+                            ColumnX, _
                             Col.Width, _
                             Me.m_RowHeight)
             End If
 
-            UserX += Col.Width
+            ColumnX += Col.Width
             i += 1
         Loop
         R = Nothing
@@ -1542,42 +1538,41 @@ Partial Public Class CodeTable
     Private Sub UpdateContentWidth(ByVal R As CodeTable.Row)
 
         Dim obj As Object
-        Dim Width As Integer
+        Dim i As Integer
         Dim Size As Integer
-        Dim l As CodeTable.Column
+        Dim Col As CodeTable.Column
         Dim TotalWidth As Integer
 
 
-        ' The loop variable Width is the column index, not a pixel width.
-        For Width = 0 To Me.m_Columns.Count - 1
-            l = Me.m_Columns.Item(Width)
+        For i = 0 To Me.m_Columns.Count - 1
+            Col = Me.m_Columns.Item(i)
             ' Row.Item returns an empty string for columns beyond the row's cells, so short rows
             ' measure as blank cells.
-            obj = R.Item(Width)
+            obj = R.Item(i)
 
             If obj Is Nothing Then
                 Size = 0
             ElseIf TypeOf obj Is Drawing.Image Then
                 Size = obj.width
             Else
-                Size = Me.m_Graphics.MeasureString(obj.ToString, l.Font, CodeTable.MEASURE_MAX, Me.m_TextFormat).Width
+                Size = Me.m_Graphics.MeasureString(obj.ToString, Col.Font, CodeTable.MEASURE_MAX, Me.m_TextFormat).Width
             End If
 
             ' ContentWidth only ever grows. Clearing or changing rows does not shrink it.
-            If Size > l.ContentWidth Then
-                l.ContentWidth = Size
+            If Size > Col.ContentWidth Then
+                Col.ContentWidth = Size
             End If
 
             ' Content plus padding on both sides plus one pixel for the grid line. For example, 50
             ' px of text with padding 4 gives 59.
-            TotalWidth = l.ContentWidth + (Me.m_ColumnPadding * 2) + 1
-            If l.Width < TotalWidth And l.ExpandToContents = True Then
+            TotalWidth = Col.ContentWidth + (Me.m_ColumnPadding * 2) + 1
+            If Col.Width < TotalWidth And Col.ExpandToContents = True Then
                 ' Width assignment through the public property raises NotifyColumnUpdated, unless
                 ' populating.
-                l.Width = TotalWidth
+                Col.Width = TotalWidth
             End If
 
-            l = Nothing
+            Col = Nothing
         Next
 
     End Sub
@@ -1589,29 +1584,29 @@ Partial Public Class CodeTable
     Private Sub CalcColumnMetrics()
         Dim i As Integer
         Dim Size As Integer
-        Dim l As CodeTable.Column
+        Dim Col As CodeTable.Column
         Dim p As Integer
 
         Me.m_ColumnDisplayMax = 0
         p = -Me.m_ColumnOffsetX
 
         For i = 0 To Me.m_Columns.Count - 1
-            l = Me.m_Columns.Item(i)
+            Col = Me.m_Columns.Item(i)
 
-            Size = l.Width
-            If Size < l.MinWidth Then Size = l.MinWidth
+            Size = Col.Width
+            If Size < Col.MinWidth Then Size = Col.MinWidth
 
             ' SetWidth is used so clamping does not notify the owner, which would call back into
             ' this method.
-            l.SetWidth(Size)
+            Col.SetWidth(Size)
             ' OffsetRight is the last pixel of the column in picture-box coordinates, scroll
             ' offset included. With no scroll and widths 64 and 80, the values are 63 and 143 and
             ' ColumnDisplayMax is 144.
-            l.OffsetRight = p + Size - 1
+            Col.OffsetRight = p + Size - 1
             Me.m_ColumnDisplayMax += Size
 
             p += Size
-            l = Nothing
+            Col = Nothing
         Next
     End Sub
 
@@ -1895,7 +1890,7 @@ Partial Public Class CodeTable
     ''' If not over the column, then returns -1</returns>
     ''' <remarks></remarks>
     Private Function GetResizeColumn(ByVal X As Integer, ByVal Y As Integer) As Integer
-        Dim Min As Integer = 5
+        Dim MaxDistance As Integer = 5
         Dim Index As Integer
 
         Dim HitResize As Boolean = False
@@ -1912,7 +1907,7 @@ Partial Public Class CodeTable
                     ' Determine if the X position is close enough to the shared border
                     ' Between this column and the column to the right.
                     If .Resizable = True Then
-                        If Math.Abs(.OffsetRight - X) <= Min Then
+                        If Math.Abs(.OffsetRight - X) <= MaxDistance Then
                             HitResize = True
                             Res = Index
                         End If
