@@ -58,7 +58,7 @@ Public Class BuilderUIFind
 
 #End Region
   
-    Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblMessage.Click
+    Private Sub lblMessage_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblMessage.Click
 
     End Sub
     Private Sub BuilderUIFind_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
