@@ -148,7 +148,6 @@ Partial Public Class CodeTable
     ''' Horizontal scroll position in pixels; column 0 starts at minus this value.
     ''' </summary>
     Private m_ColumnOffsetX As Integer
-    Private m_ColumnsDisplayed As Integer
     Private m_ColumnDisplayMax As Integer
     Private m_TextFormat As System.Drawing.StringFormat
     Private m_HeaderStyle As TextStyle

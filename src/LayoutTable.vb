@@ -47,26 +47,6 @@ Partial Public Class TorrolinLayoutTable
     '=BEGIN SECTION: SPACING VARIABLES
 
     ''' <summary>
-    ''' The top coordinate of this control.
-    ''' </summary>
-    Private m_Top As Integer
-
-    ''' <summary>
-    ''' The left coordinate of this control.
-    ''' </summary>
-    Private m_Left As Integer
-
-    ''' <summary>
-    ''' The pixed height of this control.
-    ''' </summary>
-    Private m_Height As Integer
-
-    ''' <summary>
-    ''' The pixel width of this control.
-    ''' </summary>
-    Private m_Width As Integer
-
-    ''' <summary>
     ''' Guards against re-entrant layout and mouse handling.
     ''' </summary>
     Private m_Working As Integer = 0
@@ -861,10 +841,6 @@ Partial Public Class TorrolinLayoutTable
         ' first means the nested call already sees a size at or above the minimum.
         If Width < m_MinWidth Then Width = m_MinWidth
         If Height < m_MinHeight Then Height = m_MinHeight
-        m_Left = Left
-        m_Top = Top
-        m_Width = Width
-        m_Height = Height
         ' Shares the counter with MouseMove, so a resize caused by a drag's layout does not lay
         ' out a second time.
         If m_Working = 0 Then
