@@ -1052,7 +1052,7 @@ Partial Public Class CodeTable
         Dim CurrentMatch As KeywordSet.Match
         Dim Matches() As KeywordSet.Match
         Dim Width As Single
-        Dim Temp As Single
+        Dim TextWidth As Single
         Dim DrawStyle As TextStyle
 
         If Not Config.DrawText Then Exit Sub
@@ -1084,11 +1084,11 @@ Partial Public Class CodeTable
                     ' edge of the cell, so its background fill covers everything to the right and
                     ' the next match paints over the part past this one. The NoWrap,
                     ' character-trimmed format clips the last match at the cell edge.
-                    Temp = g.MeasureString(CurrentMatch.Text, DrawFont, MEASURE_MAX, Me.m_TextFormat).Width
+                    TextWidth = g.MeasureString(CurrentMatch.Text, DrawFont, MEASURE_MAX, Me.m_TextFormat).Width
                     g.FillRectangle(DrawStyle.BackBrush, r)
                     g.DrawString(CurrentMatch.Text, DrawFont, DrawStyle.ForeBrush, r, Me.m_TextFormat)
-                    p.X += Temp
-                    Width -= Temp
+                    p.X += TextWidth
+                    Width -= TextWidth
 
                     i += 1
                 Loop
@@ -1113,13 +1113,13 @@ Partial Public Class CodeTable
                     ' Draw the characters of this match from right to left
                     j = CurrentMatch.Text.Count - 1
                     Do While j >= 0 And p.X >= Config.Rect.Left
-                        Temp = g.MeasureString(CurrentMatch.Text.Chars(j), DrawFont, MEASURE_MAX, Me.m_TextFormat).Width
-                        p.X -= Temp
+                        TextWidth = g.MeasureString(CurrentMatch.Text.Chars(j), DrawFont, MEASURE_MAX, Me.m_TextFormat).Width
+                        p.X -= TextWidth
 
                         If p.X >= Config.Rect.Left Then
                             ' The fill is one pixel narrower than the character so adjacent
                             ' backgrounds do not overlap.
-                            g.FillRectangle(DrawStyle.BackBrush, p.X, Config.Rect.Top, Temp - 1, Config.Rect.Height)
+                            g.FillRectangle(DrawStyle.BackBrush, p.X, Config.Rect.Top, TextWidth - 1, Config.Rect.Height)
                             g.DrawString(CurrentMatch.Text.Chars(j), DrawFont, DrawStyle.ForeBrush, p.X, Config.Rect.Top, Me.m_TextFormat)
                         End If
 
