@@ -498,7 +498,7 @@ Partial Public Class TorrolinLayoutTable
     ''' </summary>
     ''' <param name="X">The current mouse X coordinate.</param>
     ''' <param name="Y">The current mouse Y coordinate.</param>
-    Private Sub HandleMouseMove(ByRef X As Single, ByRef Y As Single)
+    Private Sub HandleMouseMove(ByVal X As Single, ByVal Y As Single)
         Dim Change As Single
         Dim Changed As Boolean = False
         Dim NewPosition As Integer
@@ -687,7 +687,7 @@ Partial Public Class TorrolinLayoutTable
     ''' </summary>
     ''' <param name="X">The current mouse X coordinate.</param>
     ''' <param name="Y">The current mouse Y corrdinate.</param>
-    Private Sub UpdatePointer(ByRef X As Single, ByRef Y As Single)
+    Private Sub UpdatePointer(ByVal X As Single, ByVal Y As Single)
         Dim NewCursor As Cursor
         Dim SuscepX As Boolean
         Dim SuscepY As Boolean
